@@ -1,0 +1,263 @@
+Public Class DXCluster
+    Private Macro(9) As Button
+    Private WithEvents Cluster As New SocketClient
+    Private isTNC As Boolean = False
+    Private tnc As New vbSerialComm
+    Private rtext As String = ""
+
+    Private ShowDX As Boolean = False
+    Private ShowDXString As String
+    ''' <summary>
+    ''' Starts empty so Timer1_Tick does nothing until data arrives.
+    ''' </summary>
+    Private ShowDXBuffer(-1) As String
+
+    Private Sub DXCluster_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' Stopped first so Tick does not run during teardown.
+        Timer1.Enabled = False
+        mySettings.DXClusterFormLeft = Me.Left
+        mySettings.DXClusterFormTop = Me.Top
+        mySettings.DXClusterFormHeight = Me.Height
+        mySettings.DXClusterFormWidth = Me.Width
+
+        System.IO.File.WriteAllLines(CommonFolder & "clustermacros.txt", ClusterMacros)
+        If isTNC Then
+            tnc.ClosePort()
+        Else
+            ' Sends "bye" before dropping the socket.
+            Cluster.SendData("bye" & vbCrLf)
+            Cluster.Disconnect()
+        End If
+        WriteWindowLocation(Me)
+        Form1.mnuOptionsDXSpot.Enabled = False
+    End Sub
+
+    Private Sub DXCluster_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ChangeColors()
+        ListView1.Columns.Add("Call", 72, HorizontalAlignment.Left)
+        ListView1.Columns.Add("Frequency", 72, HorizontalAlignment.Left)
+        ListView1.Columns.Add("Date", 80, HorizontalAlignment.Left)
+        ListView1.Columns.Add("Time", 66, HorizontalAlignment.Left)
+        ListView1.Columns.Add("Comments", 260, HorizontalAlignment.Left)
+        ListView1.Columns.Add("Spotter", 80, HorizontalAlignment.Left)
+
+        Dim port, Host As String
+        Dim p As Integer
+        Dim result As Integer
+        ReadWindowLocation(Me)
+
+        ' The second comma-separated field is the host; "localhost" selects the serial TNC.
+        Host = ClusterList(mySettings.Cluster).Split(",")(1)
+
+
+        If Host.Contains("localhost") Then
+            isTNC = True
+            opentnc()
+        Else
+            ' "host:port" splits into port (the host part) and p; without a colon p defaults to
+            ' 23.
+            If Host.Contains(":") Then
+                port = Host.Split(":")(0)
+                p = Val(Host.Split(":")(1))
+            Else
+                port = Host
+                p = 23
+            End If
+
+            isTNC = False
+            Cluster.Connect(port, p)
+        End If
+
+        Macro(0) = btnMacro1
+        Macro(1) = btnMacro2
+        Macro(2) = btnMacro3
+        Macro(3) = btnMacro4
+        Macro(4) = btnMacro5
+        Macro(5) = btnMacro6
+        Macro(6) = btnMacro7
+        Macro(7) = btnMacro8
+        Macro(8) = btnMacro9
+        Macro(9) = btnMacro10
+
+        For result = 0 To 9
+            'find all the buttons associated with macros and label them with the macro text. Buttons start at btnMacro1
+            Macro(result).Text = ClusterMacros(result).Split("|")(0)
+        Next
+
+        Timer1.Enabled = True
+
+
+    End Sub
+
+    Private Sub cluster_Receive(ByVal receiveData As String, ByVal ibytes As Integer, ByVal snow As String) Handles Cluster.onDataArrival
+        rxBuffer.AppendText(receiveData)
+
+        ' Prompts are matched per received chunk, so a prompt split across two chunks is not
+        ' answered.
+        If receiveData.Contains("enter your call") Then
+            Cluster.SendData(mySettings.ClusterUserID & vbCrLf)
+
+        End If
+
+        If receiveData.Contains("password") Then
+            Cluster.SendData(mySettings.ClusterUserID & vbCrLf)
+
+        End If
+
+        ShowDXString = String.Join(vbCrLf, ShowDXBuffer)
+        ShowDXString &= receiveData
+        ' Joining with CRLF and appending the new chunk to the last element glues a line split
+        ' across two receives back together; splitting on CR leaves LF at line starts, which
+        ' Timer1_Tick trims.
+        ShowDXBuffer = ShowDXString.Split(Chr(13))
+
+        rxBuffer.SelectionStart = rxBuffer.TextLength
+        rxBuffer.ScrollToCaret()
+        rxBuffer.Focus()
+    End Sub
+
+    Private Sub txbuffer_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txbuffer.KeyUp
+        If e.KeyData = Keys.Enter Then
+
+            Select Case isTNC
+                Case True
+                    ' On KeyUp the Enter has already added an empty last line, so the typed line
+                    ' is second from last.
+                    tnc.WriteData(txbuffer.Lines(txbuffer.Lines.Length - 2) & vbCrLf)
+                Case False
+                    Cluster.SendData(txbuffer.Lines(txbuffer.Lines.Length - 2) & vbCrLf)
+            End Select
+
+        End If
+    End Sub
+
+    Private Sub Button1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnMacro1.MouseUp, btnMacro2.MouseUp, btnMacro3.MouseUp, btnMacro4.MouseUp, btnMacro5.MouseUp, btnMacro6.MouseUp, btnMacro7.MouseUp, btnMacro8.MouseUp, btnMacro9.MouseUp, btnMacro10.MouseUp
+        Dim cmd As String
+        If e.Button = Windows.Forms.MouseButtons.Left Then
+            ' Tag holds the zero-based index into ClusterMacros; each entry is "label|command".
+            ' Any button other than left opens the editor.
+            cmd = ClusterMacros(CInt(DirectCast(sender, Button).Tag)).Split("|")(1)
+
+            Cluster.SendData(cmd & vbCrLf)
+
+        Else
+            ClusterMacroEditorvb.MacroId = CInt(DirectCast(sender, Button).Tag)
+            Select Case ClusterMacroEditorvb.ShowDialog
+                Case Windows.Forms.DialogResult.OK
+                    Dim m As Integer
+                    For m = 0 To 9
+                        'find all the buttons associated with macros and label them with the macro text. Buttons start at btnMacro1
+                        Macro(m).Text = ClusterMacros(m).Split("|")(0)
+                    Next
+            End Select
+        End If
+
+    End Sub
+
+    Private Sub opentnc()
+        tnc.DisplayWindow = rxBuffer
+        tnc.BaudRate = mySettings.TNCBaud.ToString()
+        tnc.PortName = mySettings.TNCPortName
+        tnc.DataBits = mySettings.TNCBits.ToString()
+        tnc.Parity = mySettings.TNCParity
+        tnc.StopBits = mySettings.TNCStop.ToString()
+        tnc.CurrentTransmissionType = vbSerialComm.TransmissionType.Text
+        tnc.OpenPort()
+        tnc.WriteData("restart" & vbCrLf)
+    End Sub
+
+
+    ''' <summary>
+    ''' lv must hold at least six entries; an empty first entry adds nothing. dir 0 appends, any
+    ''' other value inserts at the top.
+    ''' </summary>
+    Private Sub FillListView(ByVal lv() As String, ByVal dir As Integer)
+        If lv(0) = Nothing Then Exit Sub
+        Select Case lv(0)
+        End Select
+        Dim lvitem = New ListViewItem
+        lvitem.Text = lv(0)
+        lvitem.SubItems.Add(lv(1))
+        lvitem.SubItems.Add(lv(2))
+        lvitem.SubItems.Add(lv(3))
+        lvitem.SubItems.Add(lv(4))
+        lvitem.SubItems.Add(lv(5))
+        If dir = 0 Then
+            ListView1.Items.Add(lvitem)
+        Else
+            ListView1.Items.Insert(0, lvitem)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Each tick parses and removes only the first buffered line, so a burst of spots drains at one
+    ''' line per tick.
+    ''' </summary>
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        Dim temp(5) As String
+        If ShowDXBuffer.Length > 0 Then
+            Dim tempLine As String = ShowDXBuffer(0).Trim(Chr(13)).Trim(Chr(10)).Trim(Chr(13))
+
+            ' Relies on the fixed-column "DX de" layout; a line shorter than 75 characters makes
+            ' Substring throw.
+            If tempLine.Contains("DX de") And tempLine.Trim(" ").Length > 0 And Not tempLine.Contains("->") Then
+                ' These lines carry a time but no date, so today's UTC date is used.
+                temp(2) = Date.UtcNow.ToString("dd-MMM-yyyy")
+                temp(3) = tempLine.Substring(70, 5).Trim(" ")
+                temp(5) = tempLine.Substring(6, 10).Replace(":", "").Trim(" ")
+                temp(1) = tempLine.Substring(17, 8).Trim(" ")
+                temp(0) = tempLine.Substring(26, 13).Trim(" ")
+                temp(4) = tempLine.Substring(40, 24).Trim(" ")
+
+                ' Live spots go to the top of the list; listing lines below go to the bottom.
+                FillListView(temp, 1)
+
+            ElseIf tempLine.Contains("<") And tempLine.Contains(">") And tempLine.Trim(" ").Length > 0 And Not tempLine.Contains("->") Then
+                temp(0) = tempLine.Substring(10, 11).Trim(" ")
+                temp(1) = tempLine.Substring(0, 9).Trim(" ")
+                temp(2) = tempLine.Substring(22, 11).Trim(" ")
+                temp(3) = tempLine.Substring(34, 5).Trim(" ")
+                temp(4) = tempLine.Substring(41, 24).Trim(" ")
+                temp(5) = tempLine.Substring(tempLine.IndexOf("<") + 1).Trim(">").Trim(" ")
+
+                FillListView(temp, 0)
+
+            End If
+            Dim bufferList As New ArrayList
+            bufferList.AddRange(ShowDXBuffer)
+            bufferList.RemoveAt(0)
+            ShowDXBuffer = bufferList.ToArray(GetType(String))
+
+        End If
+    End Sub
+
+    Private Sub ListView1_ItemSelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.ListViewItemSelectionChangedEventArgs) Handles ListView1.ItemSelectionChanged
+        If e.IsSelected = True Then
+            Dim f As Double
+            ' The Frequency column is multiplied by 1000 before tuning, e.g. 14074.0 becomes
+            ' 14074000. Text that is not numeric throws here.
+            f = e.Item.SubItems(1).Text
+            If CATEnable Then
+                Form1.myrig.Rig_Frequency = f * 1000
+            End If
+
+        End If
+    End Sub
+
+    Public Sub SendDX(ByVal callsign As String, ByVal freq As String, ByVal comment As String)
+        Dim command As String = "DX " & freq & " " & callsign & " " & comment
+        If isTNC Then
+            tnc.WriteData(command & vbCrLf)
+
+        Else
+            Cluster.SendData(command & vbCrLf)
+        End If
+    End Sub
+
+    Public Sub ChangeColors()
+
+        Me.BackColor = Color.FromArgb(mySettings.FormBackground)
+
+    End Sub
+
+End Class

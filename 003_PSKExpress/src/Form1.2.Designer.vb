@@ -1,0 +1,57 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFileNew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ImportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConfigurationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProgramToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OptionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TXToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RXToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AbortToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContentsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents pnlToolBar As System.Windows.Forms.Panel
+    Friend WithEvents pnlWaterfall As System.Windows.Forms.Panel
+    Friend WithEvents pnlMain As System.Windows.Forms.Panel
+    Friend WithEvents Panelbtn As System.Windows.Forms.Panel
+    Friend WithEvents btnMacro9 As System.Windows.Forms.Button
+    Friend WithEvents btnMacro8 As System.Windows.Forms.Button
+    Friend WithEvents btnMacro7 As System.Windows.Forms.Button
+    Friend WithEvents btnMacro6 As System.Windows.Forms.Button
+    Friend WithEvents btnMacro5 As System.Windows.Forms.Button
+    Friend WithEvents btnMacro4 As System.Windows.Forms.Button
+    Friend WithEvents btnMacro3 As System.Windows.Forms.Button
+    Friend WithEvents btnMacro2 As System.Windows.Forms.Button
+    Friend WithEvents btnMacro1 As System.Windows.Forms.Button
+    Friend WithEvents btnMacro0 As System.Windows.Forms.Button
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents RxBuffer As System.Windows.Forms.TextBox
+    Friend WithEvents TxBuffer As System.Windows.Forms.TextBox
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnWF As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnFFT As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnDB As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnSQ As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lblmmVersion As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblFrequencySTatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblSNStatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblFilterStatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblTXRXStatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents gbradio As System.Windows.Forms.GroupBox
+    Friend WithEvents gbSolar As System.Windows.Forms.GroupBox
+    Friend WithEvents cbCATEnable As System.Windows.Forms.CheckBox
+    Friend WithEvents lblMode As System.Windows.Forms.Label
+    Friend WithEvents lblFreq As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,51 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuNotches4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNothces5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNotches6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNotches7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents gbOrigian As System.Windows.Forms.GroupBox
+    Friend WithEvents rbFloat As System.Windows.Forms.RadioButton
+    Friend WithEvents RBMain As System.Windows.Forms.RadioButton
+    Friend WithEvents WindowsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FloatingLogToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PreviouslyWorkedToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LookupToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LoogbookToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents progressBar1 As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents ResyncWaterfallToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QuickLookupToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AwardsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ArrlToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DXCCToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WASToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WACToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TenTenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DXCCToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WASToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DigitalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EPCToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WorkedToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DisplayToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RXDisplayPropertiesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TXDisplayPropertiesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuADIFImport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuYGPSKImport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UpdateDatafileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AutoCQToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlAutoCQ As System.Windows.Forms.Panel
+    Friend WithEvents AutoCqTimer As System.Windows.Forms.Timer
+    Friend WithEvents RTTYShiftToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Shift85 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Shift170 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Shift183 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Shift200 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As ToolStripSeparator
+    Friend WithEvents Shift425 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Shift450 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Shift850 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DXClusterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RadioControlToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

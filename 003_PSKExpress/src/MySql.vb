@@ -1,0 +1,43 @@
+Module mysql
+
+    Public conn As New MySql.Data.MySqlClient.MySqlConnection
+
+    ''' <summary>
+    ''' Only MySQL errors are caught and shown in a message box. Any other exception reaches the
+    ''' caller.
+    ''' </summary>
+    Public Function ExecuteNonMysqlQuery(ByVal sql As String) As Boolean
+        Try
+            Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(sql, conn)
+            cmd.ExecuteNonQuery()
+        Catch ex As MySql.Data.MySqlClient.MySqlException
+            MessageBox.Show(ex.Message)
+        End Try
+    End Function
+
+    Sub openmysql()
+        Dim CS As String
+        ' Any LookUpType other than 1 or 2 returns here and leaves the connection untouched.
+        Select Case mySettings.LookUpType
+            Case 1
+                CS = "Server=127.0.0.1;Uid=fccuser;Database=fccuser;"
+            Case 2
+                CS = "Server=203.0.113.10;Uid=fccuser;Database=fccuser;"
+            Case Else
+                Exit Sub
+        End Select
+        Try
+            ' The string is assigned and Open is tried only while Database is empty.
+            If conn.Database = "" Then
+                conn.ConnectionString = CS
+                conn.Open()
+            End If
+        Catch ex As MySql.Data.MySqlClient.MySqlException
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+
+    Sub closemysql()
+        conn.Close()
+    End Sub
+End Module

@@ -1,0 +1,36 @@
+''' <summary>
+''' Plain licence record that holds every field as text, with no parsing. Each field starts as an
+''' empty string, so an unset field reads as "" rather than Nothing.
+''' </summary>
+Public Class tfccrec
+  Public usi As String = ""
+  Public callsign As String = ""
+  Public licenseID As String = ""
+  Public firstname As String = ""
+  Public mi As String = ""
+  Public lastname As String = ""
+  Public address As String = ""
+  Public city As String = ""
+  Public state As String = ""
+  Public zipcode As String = ""
+  Public pobox As String = ""
+  Public opclass As String = ""
+  Public prevcall As String = ""
+  Public status As String = ""
+  Public grantdate As String = ""
+  Public expiredate As String = ""
+  Public cancellationdate As String = ""
+  Public effdate As String = ""
+  Public actiondate As String = ""
+  Public entityname As String = ""
+  Public tenten As String = ""
+  Public vp As String = ""
+  Public county As String = ""
+  Public latitude As String = ""
+  Public longitude As String = ""
+  Public grid As String = ""
+  Public EPC As String = ""
+  Public P070 As String = ""
+  Public comments As String = ""
+  Public country As String = ""
+End Class
