@@ -145,6 +145,14 @@ Public Class FloatLog
         edcall.Focus()
     End Sub
 
+    ''' <summary>
+    ''' Looks up the call on its own thread; ThreadComplete brings the result.
+    ''' </summary>
+    Private Sub DoLookup()
+        oLookup.LookupType = mySettings.LookUpType
+        oLookup.StartLookup(edcall.Text)
+    End Sub
+
     Public Sub LookupEventHandler(ByVal res As tfccrec) Handles oLookup.ThreadComplete
         Dim grid, Dist, az, pcall As String
         Dim Pfixes As String
@@ -214,7 +222,7 @@ Public Class FloatLog
 
     End Sub
 
-    Private Sub RealTimeEQSL()
+    Public Sub RealTimeEQSL()
         Dim adiflist As New ArrayList
         Dim str As String = "", estr As String
         Dim wc As WebClient

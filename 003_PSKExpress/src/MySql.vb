@@ -1,6 +1,6 @@
 Module mysql
 
-    Public conn As New MySql.Data.MySqlClient.MySqlConnection
+    Public conn As New Global.MySql.Data.MySqlClient.MySqlConnection
 
     ''' <summary>
     ''' Only MySQL errors are caught and shown in a message box. Any other exception reaches the
@@ -8,9 +8,9 @@ Module mysql
     ''' </summary>
     Public Function ExecuteNonMysqlQuery(ByVal sql As String) As Boolean
         Try
-            Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(sql, conn)
+            Dim cmd As New Global.MySql.Data.MySqlClient.MySqlCommand(sql, conn)
             cmd.ExecuteNonQuery()
-        Catch ex As MySql.Data.MySqlClient.MySqlException
+        Catch ex As Global.MySql.Data.MySqlClient.MySqlException
             MessageBox.Show(ex.Message)
         End Try
     End Function
@@ -27,12 +27,12 @@ Module mysql
                 Exit Sub
         End Select
         Try
-            ' The string is assigned and Open is tried only while Database is empty.
-            If conn.Database = "" Then
+            ' The string is assigned and Open is tried only while the connection is not open.
+            If conn.State <> ConnectionState.Open Then
                 conn.ConnectionString = CS
                 conn.Open()
             End If
-        Catch ex As MySql.Data.MySqlClient.MySqlException
+        Catch ex As Global.MySql.Data.MySqlClient.MySqlException
             MessageBox.Show(ex.Message)
         End Try
     End Sub

@@ -1,0 +1,28 @@
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("AxMMVARILib")]
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Tests")]
+
+namespace MMVARILib {
+
+    internal sealed partial class _DMMVARIEvents_EventProvider {
+        
+        /// <summary>
+        /// Unadvises every sink still advised and drops the connection point, so the next add
+        /// looks it up again. Dispose calls it; it is a plain method, not the destructor.
+        /// </summary>
+        public void Finalize() {
+            System.Threading.Monitor.Enter(this);
+            try {
+                if ((this.m_ConnectionPoint != null)) {
+                    foreach (MMVARILib._DMMVARIEvents_SinkHelper helper in this.m_aEventSinkHelpers) {
+                        this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                    }
+                    this.m_ConnectionPoint = null;
+                    this.m_aEventSinkHelpers = null;
+                }
+            }
+            finally {
+                System.Threading.Monitor.Exit(this);
+            }
+        }
+    }
+}

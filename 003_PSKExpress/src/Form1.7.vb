@@ -1,0 +1,96 @@
+Imports System.Data.SQLite
+Imports System.Threading
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Chooses the sound devices named in the settings; the first device when a name is not
+    ''' found.
+    ''' </summary>
+    Public Sub SetSoundCard()
+        If MyMixer Is Nothing Then MyMixer = New soundAPI
+        MyMixer.DeviceNameIn = Math.Max(0, MyMixer.PublicDeviceIn.IndexOf(mySettings.SoundIn)).ToString
+        MyMixer.DeviceNameOut = Math.Max(0, MyMixer.PublicDeviceOut.IndexOf(mySettings.SoundOut)).ToString
+    End Sub
+
+    ''' <summary>
+    ''' Logs the contact of the log panel; an empty call logs nothing.
+    ''' </summary>
+    Public Sub btnlog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnlog.Click
+        If edcall.Text = "" Then Exit Sub
+        Dim r As New DataAccess.tLogRec
+        r.Callsign = edcall.Text
+        r.Name = edname.Text
+        r.RstRcv = edrstrcv.Text
+        r.RstSnt = edrsnt.Text
+        r.Band = cboband.Text
+        r.Mode = FormatMode(cboMode.Text, cboSpeed.Text)
+        r.Country = cbocountry.Text
+        r.State = cbostate.Text
+        r.County = cbocounty.Text
+        r.grid = edgrid.Text
+        r.tenten = edtenten.Text
+        r.vp = edvp.Text
+        r.epc = edepc.Text
+        r.p070 = ed070.Text
+        r.comments = edcomments.Text
+        If UseSerialNumber Then
+            r.ExchangeRcvd = txtExRcvd.Text
+            r.ExchangeSent = txtExSent.Text
+            mySettings.SerialNumber += 1
+            txtExSent.Text = String.Format("{0:000}", mySettings.SerialNumber)
+            If FloatLog.IsHandleCreated Then FloatLog.txtExSent.Text = txtExSent.Text
+        End If
+        myData.AddRecord(r, mySettings.Logname, mySettings.DataBaseName)
+
+        If mySettings.EQSLAutoUpload Then
+            ' Sends the newest row of the log, so it starts after AddRecord.
+            Dim eqsl As New Thread(AddressOf FloatLog.RealTimeEQSL)
+            eqsl.Start()
+        End If
+        If mySettings.AutoClearLogFields Then btnClear_Click(Me, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the earlier contacts of a call, portable forms included, in the Previously Worked
+    ''' window.
+    ''' </summary>
+    Public Sub GetPreviousWork(ByVal callsign As String)
+        Dim dt As New DataTable
+        Using cn As New SQLiteConnection("Data Source=" & mySettings.DataBaseName)
+            Dim da As New SQLiteDataAdapter("select * from [" & mySettings.Logname & "] where callsign = @call or callsign like @call || '/%' or callsign like '%/' || @call order by date_time", cn)
+            da.SelectCommand.Parameters.AddWithValue("@call", ParseCallsign(callsign))
+            da.Fill(dt)
+        End Using
+        pwork.DataGridView1.DataSource = dt
+    End Sub
+
+    ''' <summary>
+    ''' Looks up the call on its own thread; ThreadComplete brings the result.
+    ''' </summary>
+    Private Sub DoLookup()
+        oLookup.LookupType = mySettings.LookUpType
+        oLookup.StartLookup(edcall.Text)
+    End Sub
+
+    Private Sub DoAutoCQ()
+        Throw New NotImplementedException
+    End Sub
+
+    ''' <summary>
+    ''' Switches the modem to transmit or back to receive and shows the state.
+    ''' </summary>
+    Public Sub TXRX(ByVal state As Boolean)
+        Throw New NotImplementedException
+    End Sub
+
+    Public Sub RXDisplayPropertiesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RXDisplayPropertiesToolStripMenuItem.Click
+        Throw New NotImplementedException
+    End Sub
+
+    Public Sub TXDisplayPropertiesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TXDisplayPropertiesToolStripMenuItem.Click
+        Throw New NotImplementedException
+    End Sub
+
+End Class
