@@ -620,7 +620,7 @@ Partial Public Class Form1
 
             For i = 0 To .dgv.Columns.Count - 1
                 .cboFilter.Items.Add(.dgv.Columns(i).Name)
-                .dgv.Columns("pkey").Width = 0
+                .dgv.Columns("pkey").Visible = False
                 Application.DoEvents()
             Next
         End With
@@ -649,7 +649,7 @@ Partial Public Class Form1
 
             For i = 0 To .dgv.Columns.Count - 1
                 .cboFilter.Items.Add(.dgv.Columns(i).Name)
-                .dgv.Columns("pkey").Width = 0
+                .dgv.Columns("pkey").Visible = False
                 Application.DoEvents()
             Next
         End With
@@ -703,7 +703,7 @@ Partial Public Class Form1
             .Show()
             For i = 0 To .dgv.Columns.Count - 1
                 .cboFilter.Items.Add(.dgv.Columns(i).Name)
-                .dgv.Columns("pkey").Width = 0
+                .dgv.Columns("pkey").Visible = False
                 Application.DoEvents()
             Next
         End With
