@@ -9,7 +9,6 @@ Imports Microsoft.Win32
 ''' </summary>
 Public Module Module1
 
-    Public mySettings As New clsSettings
     Public myData As New DataAccess
     Public MyRegistration As New clsRegistration
     Public mylookup As New LookupClass
@@ -25,6 +24,11 @@ Public Module Module1
     Public MyDocumentsFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
     Public TempFolder As String = Path.GetTempPath.TrimEnd(Path.DirectorySeparatorChar)
     Public PKDB As String = CommonFolder & "PKDB.db"
+
+    ''' <summary>
+    ''' Declared after the folders, whose values its defaults use.
+    ''' </summary>
+    Public mySettings As New clsSettings
 
     Public DialogFilter As String = "SQLite Database (*.db)|*.db|All files (*.*)|*.*"
     Public InvaldiCharacters As String() = {" ", "-", "/", "\", ".", ",", "'", """", "(", ")", "[", "]", "+", "*", "&", "%", "!", "?", "<", ">", "=", ";", ":"}
