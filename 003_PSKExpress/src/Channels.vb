@@ -1,8 +1,8 @@
 Public Class Channels
     Public channel As Integer
     Private Sub Channels_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        ' bRxEnabled is indexed one above this form's channel (channel 0 uses bRxEnabled(1)),
-        ' while frmChannelEnable and strMode use channel directly.
+        ' The modem's receivers are indexed one above this form's channel (channel 0 uses
+        ' bRxEnabled(1)), while frmChannelEnable uses channel directly.
         Form1.MM.bRxEnabled(channel + 1) = False
         Form1.frmChannelEnable(channel) = False
         ' Only channels 0 to 3 have a menu item; any other value leaves the menus unchanged.
@@ -32,7 +32,7 @@ Public Class Channels
         Form1.MM.wFFTType = 0
         Timer1.Enabled = False
     End Sub
-    Private Sub RXBuffer_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RXBuffer_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles RXBuffer.DoubleClick
         ' The clipboard is cleared first, so a blank or whitespace-only selection leaves it empty.
         Clipboard.Clear()
         Dim strT As String
@@ -43,8 +43,8 @@ Public Class Channels
     End Sub
 
 
-    Private Sub cboMode_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Form1.MM.strMode(channel) = cboMode.SelectedItem
+    Private Sub cboMode_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboMode.SelectedIndexChanged
+        Form1.MM.strMode(channel + 1) = cboMode.SelectedItem
     End Sub
 
     Private Sub ClearRXToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearRXToolStripMenuItem.Click

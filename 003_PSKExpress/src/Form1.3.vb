@@ -416,7 +416,7 @@ Partial Public Class Form1
         th.Start()
     End Sub
 
-    Private Sub MM_OnMode(ByVal sender As System.Object, ByVal e As AxMMVARILib._DMMVARIEvents_OnModeEvent)
+    Private Sub MM_OnMode(ByVal sender As System.Object, ByVal e As AxMMVARILib._DMMVARIEvents_OnModeEvent) Handles MM.OnMode
         LabelMode.Text = mm.strMode(0).ToUpper
     End Sub
 
@@ -607,7 +607,7 @@ Partial Public Class Form1
         Return oldband <> band
     End Function
 
-    Private Sub MMV_OnRMouseDown(ByVal sender As Object, ByVal e As AxMMVARILib._DXMMVViewEvents_OnRMouseDownEvent)
+    Private Sub MMV_OnRMouseDown(ByVal sender As Object, ByVal e As AxMMVARILib._DXMMVViewEvents_OnRMouseDownEvent) Handles mmv.OnRMouseDown
         SelectedFreq = e.wFreq
         ' Maps Hz to pixels from 0 Hz, for example 1500 Hz on a 600-pixel view spanning 3000 Hz
         ' gives pixel 300, and 305 after the 5-pixel offset.
