@@ -15,6 +15,7 @@ namespace MMVARI
         private Bitmap picture;
         private int cursor = -1;
         private int cursorHz;
+        private int type;
 
         public View() : base(typeof(_DXMMVViewEvents))
         {
@@ -43,9 +44,21 @@ namespace MMVARI
         }
 
         /// <summary>
-        /// 1 draws the waterfall, 0 the FFT.
+        /// 1 draws the waterfall, 0 the FFT. Setting it starts a blank picture.
         /// </summary>
-        public int wType { get; set; }
+        public int wType
+        {
+            get { return type; }
+            set
+            {
+                type = value;
+                if (picture == null)
+                    return;
+                using (Graphics g = Graphics.FromImage(picture))
+                    g.Clear(palette[0]);
+                window.Invalidate();
+            }
+        }
 
         /// <summary>
         /// Dial frequency of the radio; when set, the frequency at the cursor is shown in kHz.

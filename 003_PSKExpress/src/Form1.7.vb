@@ -93,4 +93,84 @@ Partial Public Class Form1
         Throw New NotImplementedException
     End Sub
 
+#Region "Modem"
+
+    ''' <summary>
+    ''' Puts a notch at the frequency clicked on the waterfall into the first free entry of the
+    ''' Notches menu and into the modem.
+    ''' </summary>
+    Private Sub AddNotchToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddNotchToolStripMenuItem.Click
+        For Each n As ToolStripMenuItem In Notches
+            If Not n.Available Then
+                n.Tag = SelectedFreq
+                n.Text = SelectedFreq & " Hz"
+                n.Available = True
+                SetNotch(SelectedFreq)
+                Exit Sub
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Removes the clicked notch. The modem holds one custom filter, so the notches left are put
+    ''' back in menu order and the last of them stays in force.
+    ''' </summary>
+    Private Sub mnuNotches_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNotches1.Click, mnuNotches2.Click, mnuNotches3.Click, mnuNotches4.Click, mnuNothces5.Click, mnuNotches6.Click, mnuNotches7.Click
+        Dim item As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
+        item.Available = False
+        item.Text = "None"
+        MM.DeleteCustomFilter()
+        For Each n As ToolStripMenuItem In Notches
+            If n.Available Then SetNotch(n.Tag)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A band-stop filter 50 Hz wide centred on freq.
+    ''' </summary>
+    Private Sub SetNotch(ByVal freq As Integer)
+        MM.CreateCustomFilterByKW(3, 128, freq - 25, freq + 25, 60)
+    End Sub
+
+    ''' <summary>
+    ''' Checks the chosen RTTY shift, unchecks the others and gives the modem its shift in Hz from
+    ''' the item's text. The separator in the menu has no Tag and chooses nothing.
+    ''' </summary>
+    Private Sub Shift_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Shift85.Click, Shift170.Click, Shift183.Click, Shift200.Click, Shift425.Click, Shift450.Click, Shift850.Click, ToolStripMenuItem1.Click
+        If sender.Tag Is Nothing Then Exit Sub
+        For i As Integer = 0 To 6
+            RTTYShift(i).Checked = (i = CInt(sender.Tag))
+        Next
+        MM.dblRTTYShift = Val(sender.Text)
+    End Sub
+
+    ''' <summary>
+    ''' Starts the waterfall afresh in the display the buttons show.
+    ''' </summary>
+    Private Sub ResyncWaterfallToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResyncWaterfallToolStripMenuItem.Click
+        mmv.wType = If(btnWF.Checked, 1, 0)
+    End Sub
+
+    Private Sub cbATC_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbATC.CheckedChanged
+        mySettings.ATC = cbATC.Checked
+    End Sub
+
+    ''' <summary>
+    ''' Gives the modem's clock the timing offset and keeps it.
+    ''' </summary>
+    Private Sub udTiming_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles udTiming.ValueChanged
+        mySettings.OffsetTiming = udTiming.Value
+        MM.SetClockAdjust(mySettings.OffsetTiming, mySettings.SampleFreq)
+    End Sub
+
+#End Region
+
+#Region "Help"
+
+    Private Sub VersionInfoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VersionInfoToolStripMenuItem.Click
+        MessageBox.Show(MyVersionInfo, "Version Info", MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+#End Region
+
 End Class
