@@ -332,7 +332,7 @@ Partial Public Class Form1
     End Sub
 
     Public Sub SnapToTXFreq(ByVal chan As Integer)
-        If frmChannels(chan).Created Then
+        If frmChannels(chan) IsNot Nothing AndAlso frmChannels(chan).Created Then
             MM.bNET = False
             btnNET.Checked = False
             MM.wTxCarrier = MM.wRxCarrier(chan + 1)
