@@ -105,7 +105,7 @@ Partial Public Class Form1
         Next
 
         ' WriteAllLines replaces any existing file at this path.
-        IO.File.WriteAllLines("c:\WaterPalette", wp)
+        IO.File.WriteAllLines(UserDataFolder & "WaterPalette", wp)
 
     End Sub
 
