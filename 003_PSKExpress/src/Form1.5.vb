@@ -17,6 +17,7 @@ Partial Public Class Form1
                 TXRX(False)
             Case 4 'Code for halt
                 TxBuffer.Clear()
+                MM.wBufferCount = 0
                 TXRX(False)
             Case 5 'code fo send id
                 MM.SendCWID(mySettings.CWID)
@@ -469,7 +470,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub edgrid_Leave_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub edgrid_Leave_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles edgrid.Leave
         PostBearingDistance()
 
     End Sub
@@ -482,6 +483,8 @@ Partial Public Class Form1
         dist = MaidenheadLocator.Distance(mySettings.Grid, edgrid.Text)
         azText = CStr(CInt(az))
         distText = CStr(CInt(dist))
+        lblGeo.Text = distText & " KM @ " & azText & " Degrees"
+        lblGeo.Left = 650 - lblGeo.Width
     End Sub
 
     Private Sub btnInputGain_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInputGain.Click

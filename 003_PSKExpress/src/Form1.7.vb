@@ -74,23 +74,253 @@ Partial Public Class Form1
         oLookup.StartLookup(edcall.Text)
     End Sub
 
-    Private Sub DoAutoCQ()
-        Throw New NotImplementedException
+#Region "Transmit"
+
+    ''' <summary>
+    ''' Each key typed in the TX window goes to the modem, backspace and control codes included.
+    ''' </summary>
+    Private Sub TxBuffer_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles TxBuffer.KeyPress
+        queue_Char(AscW(e.KeyChar))
     End Sub
 
     ''' <summary>
-    ''' Switches the modem to transmit or back to receive and shows the state.
+    ''' Switches the modem to transmit or back to receive and shows the state. Back to receive
+    ''' waits, taking the window's messages, until the modem has sent what is queued.
     ''' </summary>
     Public Sub TXRX(ByVal state As Boolean)
-        Throw New NotImplementedException
+        If Not state Then
+            While MM.bTX And MM.wBufferCount > 0
+                Application.DoEvents()
+                Thread.Sleep(10)
+            End While
+        End If
+        MM.bTX = state
+        lblTXRXStatus.Text = If(state, "TX", "RX")
+        lblTXRXStatus.BackColor = If(state, Color.Red, Color.LimeGreen)
     End Sub
 
+    Private Sub lblTXRXStatus_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblTXRXStatus.Click
+        TXRX(Not MM.bTX)
+    End Sub
+
+    Private Sub TXToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TXToolStripMenuItem.Click
+        TXRX(True)
+    End Sub
+
+    Private Sub RXToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RXToolStripMenuItem.Click
+        TXRX(False)
+    End Sub
+
+    ''' <summary>
+    ''' Drops what is queued and goes back to receive at once.
+    ''' </summary>
+    Private Sub AbortToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AbortToolStripMenuItem.Click
+        MM.wBufferCount = 0
+        TXRX(False)
+    End Sub
+
+#End Region
+
+#Region "Macros"
+
+    ''' <summary>
+    ''' The control tokens of macros and the queue_Char codes they stand for.
+    ''' </summary>
+    Private ReadOnly MacroCodes As New Dictionary(Of String, UInt16) From {{"<RX>", 3}, {"<HALT>", 4}, {"<CWID>", 5}, {"<LOG>", 248}, {"<LOGCLEAR>", 249}}
+
+    ''' <summary>
+    ''' The guest operator's call, name, QTH, 10-10, 070, VP and EPC, or Nothing.
+    ''' </summary>
+    Private GuestOperator As String()
+
+    ''' <summary>
+    ''' A left click sends the button's macro of the current bank; a right click edits it. The
+    ''' first 30 macros are kept in MacroId and MacroText, the next 30 in NewMacroId and
+    ''' NewMacroText.
+    ''' </summary>
+    Private Sub btnMacro_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles btnMacro0.MouseUp, btnMacro1.MouseUp, btnMacro2.MouseUp, btnMacro3.MouseUp, btnMacro4.MouseUp, btnMacro5.MouseUp, btnMacro6.MouseUp, btnMacro7.MouseUp, btnMacro8.MouseUp, btnMacro9.MouseUp
+        Dim i As Integer = Array.IndexOf(MacroButtons, sender) + mySettings.MacroIndex
+        Dim ids As String() = If(i < 30, mySettings.MacroId, mySettings.NewMacroId)
+        Dim texts As String() = If(i < 30, mySettings.MacroText, mySettings.NewMacroText)
+        i = i Mod 30
+        If e.Button = MouseButtons.Left Then
+            SendMacro(texts(i))
+        ElseIf e.Button = MouseButtons.Right Then
+            Dim editor As New MacroEditor
+            editor.TextBoxLabel.Text = ids(i)
+            editor.TextBoxText.Text = texts(i).Replace(vbCr, vbCrLf)
+            If editor.ShowDialog = DialogResult.OK Then
+                ids(i) = editor.TextBoxLabel.Text
+                texts(i) = editor.TextBoxText.Text.Replace(vbCrLf, vbCr).Replace(vbLf, vbCr)
+                CType(sender, Button).Text = ids(i)
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Sends a macro through the TX window with its fields filled in; each control token does
+    ''' its queue_Char code in its place, and &lt;TX&gt; keys the transmitter. A macro clicked
+    ''' while one is being sent is not taken.
+    ''' </summary>
+    Private Sub SendMacro(ByVal text As String)
+        If ProcessingMacro Then Exit Sub
+        ProcessingMacro = True
+        For Each field As KeyValuePair(Of String, String) In MacroFields()
+            text = text.Replace(field.Key, field.Value)
+        Next
+        For Each part As String In System.Text.RegularExpressions.Regex.Split(text, "(<TX>|" & String.Join("|", MacroCodes.Keys) & ")")
+            If part = "<TX>" Then
+                TXRX(True)
+            ElseIf MacroCodes.ContainsKey(part) Then
+                queue_Char(MacroCodes(part))
+            Else
+                For Each c As Char In part
+                    TxBuffer.AppendText(If(c = vbCr, vbCrLf, c))
+                    queue_Char(AscW(c))
+                Next
+            End If
+        Next
+        ProcessingMacro = False
+    End Sub
+
+    ''' <summary>
+    ''' The field tokens of macros and their values: the station's own, or the guest operator's
+    ''' while one is set, and the contact's from the log panel.
+    ''' </summary>
+    Private Function MacroFields() As Dictionary(Of String, String)
+        Dim own As String() = {mySettings.Callsign, mySettings.FirstName, mySettings.QTH, mySettings.TenTen, ListValue(p070, mySettings.Callsign), ListValue(vp, mySettings.TenTen), ListValue(EPC, mySettings.Callsign)}
+        If GuestOperator IsNot Nothing Then own = GuestOperator
+        Return New Dictionary(Of String, String) From {
+            {"<MYCALL>", own(0)}, {"<MYNAME>", own(1)}, {"<MYQTH>", own(2)}, {"<MYTENTEN>", own(3)}, {"<MY070>", own(4)}, {"<MYVP>", own(5)}, {"<MYEPC>", own(6)},
+            {"<CALL>", edcall.Text}, {"<NAME>", edname.Text}, {"<RST>", edrsnt.Text}, {"<GRID>", edgrid.Text}, {"<TENTEN>", edtenten.Text},
+            {"<VP>", edvp.Text}, {"<070>", ed070.Text}, {"<EPC>", edepc.Text}, {"<SERIAL>", txtExSent.Text}}
+    End Function
+
+    Private Function ListValue(ByVal list As Dictionary(Of String, String), ByVal key As String) As String
+        Return If(list.ContainsKey(key), list(key), "")
+    End Function
+
+    ''' <summary>
+    ''' On OK the guest's values stand in for the station's own in macros until the program ends;
+    ''' an empty call gives the station its own back.
+    ''' </summary>
+    Private Sub GuestOperatorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GuestOperatorToolStripMenuItem.Click
+        Dim guest As New DialogGuest
+        If guest.ShowDialog <> DialogResult.OK Then Exit Sub
+        GuestOperator = {guest.TextBoxCallSign.Text, guest.TextBoxName.Text, guest.TextBoxQTH.Text, guest.TextBoxTenTen.Text, guest.TextBox070.Text, guest.TextBoxVP.Text, guest.TextBoxEPC.Text}
+        If guest.TextBoxCallSign.Text = "" Then GuestOperator = Nothing
+    End Sub
+
+#End Region
+
+#Region "Auto CQ"
+
+    ''' <summary>
+    ''' Starts Auto CQ, which sends the CQ macro (the first) and again each time AutoCQTime
+    ''' seconds have passed after it, or stops it.
+    ''' </summary>
+    Private Sub AutoCQToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AutoCQToolStripMenuItem.Click, pnlAutoCQ.Click, lblAutoCqTime.Click
+        If AutoCQEnable Then
+            DoAutoCQ()
+            Exit Sub
+        End If
+        AutoCQEnable = True
+        AutoCQToolStripMenuItem.Checked = True
+        lblAutoCqTime.Visible = True
+        AutoCqTimer.Enabled = True
+        SendAutoCQ()
+    End Sub
+
+    Private Sub AutoCqTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AutoCqTimer.Tick
+        If AutoCQTimeOut <= 0 And Not ProcessingMacro Then SendAutoCQ()
+    End Sub
+
+    Private Sub SendAutoCQ()
+        SendMacro(mySettings.MacroText(0))
+        AutoCQTimeOut = mySettings.AutoCQTime
+        lblAutoCqTime.Text = AutoCQTimeOut.ToString
+    End Sub
+
+    ''' <summary>
+    ''' Stops Auto CQ, so the operator can answer the station that replied.
+    ''' </summary>
+    Private Sub DoAutoCQ()
+        AutoCQEnable = False
+        AutoCqTimer.Enabled = False
+        AutoCQToolStripMenuItem.Checked = False
+        lblAutoCqTime.Visible = False
+    End Sub
+
+#End Region
+
+#Region "Receive and transmit windows"
+
+    ''' <summary>
+    ''' Font and font colour from the font dialog, then the background from the colour dialog;
+    ''' False when the font dialog is cancelled.
+    ''' </summary>
+    Private Function ChooseDisplay(ByVal box As TextBox) As Boolean
+        Dim fd As New FontDialog With {.Font = box.Font, .Color = box.ForeColor, .ShowColor = True}
+        Dim cd As New ColorDialog With {.Color = box.BackColor}
+        If fd.ShowDialog <> DialogResult.OK Then Return False
+        box.Font = fd.Font
+        box.ForeColor = fd.Color
+        If cd.ShowDialog = DialogResult.OK Then box.BackColor = cd.Color
+        Return True
+    End Function
+
     Public Sub RXDisplayPropertiesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RXDisplayPropertiesToolStripMenuItem.Click
-        Throw New NotImplementedException
+        If Not ChooseDisplay(RxBuffer) Then Exit Sub
+        mySettings.RXFont = SerializeFontObject(RxBuffer.Font)
+        mySettings.RXFontColor = RxBuffer.ForeColor.ToArgb
+        mySettings.RXColor = RxBuffer.BackColor.ToArgb
     End Sub
 
     Public Sub TXDisplayPropertiesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TXDisplayPropertiesToolStripMenuItem.Click
-        Throw New NotImplementedException
+        If Not ChooseDisplay(TxBuffer) Then Exit Sub
+        mySettings.TXFont = SerializeFontObject(TxBuffer.Font)
+        mySettings.TXFontColor = TxBuffer.ForeColor.ToArgb
+        mySettings.TXColor = TxBuffer.BackColor.ToArgb
     End Sub
+
+    Private Sub ClearRXDisplayToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearRXDisplayToolStripMenuItem.Click
+        RxBuffer.Clear()
+    End Sub
+
+    ''' <summary>
+    ''' Clears the TX window and drops what it had queued.
+    ''' </summary>
+    Private Sub ClearTXDisplayToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearTXDisplayToolStripMenuItem.Click
+        TxBuffer.Clear()
+        MM.wBufferCount = 0
+    End Sub
+
+    ''' <summary>
+    ''' The text selected in the receive window goes to the clipboard as the window's pop-up
+    ''' opens; the pop-up's items paste it into the log fields.
+    ''' </summary>
+    Private Sub LogPopup_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles LogPopup.Opening
+        If RxBuffer.SelectionLength > 0 Then RxBuffer.Copy()
+    End Sub
+
+    Private Sub CallToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CallToolStripMenuItem.Click
+        edcall.Clear()
+        edcall.Paste()
+        edcall_Leave(Me, Nothing)
+    End Sub
+
+    Private Sub GridSquareToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GridSquareToolStripMenuItem.Click
+        edgrid.Clear()
+        edgrid.Paste()
+        edgrid_Leave_1(Me, Nothing)
+    End Sub
+
+    Private Sub LogPopupField_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NameToolStripMenuItem.Click, RSTToolStripMenuItem.Click, ToolStripMenuItem7.Click, VPToolStripMenuItem.Click, ToolStripMenuItem8.Click, EPCToolStripMenuItem1.Click
+        Dim fields As New Dictionary(Of Object, TextBox) From {{NameToolStripMenuItem, edname}, {RSTToolStripMenuItem, edrstrcv}, {ToolStripMenuItem7, edtenten}, {VPToolStripMenuItem, edvp}, {ToolStripMenuItem8, ed070}, {EPCToolStripMenuItem1, edepc}}
+        fields(sender).Clear()
+        fields(sender).Paste()
+    End Sub
+
+#End Region
 
 End Class

@@ -551,7 +551,6 @@ Partial Class Form1
         '
         'ContestSetupToolStripMenuItem
         '
-        Me.ContestSetupToolStripMenuItem.Enabled = False
         Me.ContestSetupToolStripMenuItem.Name = "ContestSetupToolStripMenuItem"
         Me.ContestSetupToolStripMenuItem.Size = New System.Drawing.Size(174, 22)
         Me.ContestSetupToolStripMenuItem.Text = "Contest Setup"
@@ -950,7 +949,6 @@ Partial Class Form1
         '
         'GuestOperatorToolStripMenuItem
         '
-        Me.GuestOperatorToolStripMenuItem.Enabled = False
         Me.GuestOperatorToolStripMenuItem.Image = CType(resources.GetObject("GuestOperatorToolStripMenuItem.Image"), System.Drawing.Image)
         Me.GuestOperatorToolStripMenuItem.Name = "GuestOperatorToolStripMenuItem"
         Me.GuestOperatorToolStripMenuItem.ShortcutKeys = System.Windows.Forms.Keys.F11

@@ -100,11 +100,36 @@ Public Class clsSettings
     <Category("Macros")> Public Property MacorBankNames As String()
     <Category("Macros")> Public Property MacroId As String() = MacroLabels
     <Category("Macros")> Public Property NewMacroId As String()
+    ''' <summary>
+    ''' The texts of the macros that MacroId and NewMacroId label; a line break is kept as a
+    ''' carriage return. The tokens are listed in the README.
+    ''' </summary>
+    <Category("Macros")> Public Property MacroText As String() = MacroTexts
+    <Category("Macros")> Public Property NewMacroText As String()
+    ''' <summary>
+    ''' Seconds Auto CQ waits after each CQ for a reply.
+    ''' </summary>
+    <Category("Macros")> Public Property AutoCQTime As Integer = 30
 
     Private Shared ReadOnly Property MacroLabels As String()
         Get
             Dim labels As String() = {"CQ", "Answer", "Reply", "Name/QTH", "Rig", "73", "BTU", "Log", "Log/Clear", "CW ID"}
             Return Enumerable.Range(0, 30).Select(Function(i) If(i < 10, labels(i), "F" & (i Mod 10 + 1).ToString)).ToArray
+        End Get
+    End Property
+
+    Private Shared ReadOnly Property MacroTexts As String()
+        Get
+            Dim texts As String() = {
+                "<TX>" & vbCr & "CQ CQ CQ de <MYCALL> <MYCALL> <MYCALL>" & vbCr & "CQ CQ CQ de <MYCALL> <MYCALL> <MYCALL> pse k" & vbCr & "<RX>",
+                "<TX>" & vbCr & "<CALL> <CALL> de <MYCALL> <MYCALL> <MYCALL> kn" & vbCr & "<RX>",
+                "<TX>" & vbCr & "<CALL> de <MYCALL>" & vbCr,
+                "Name: <MYNAME>" & vbCr & "QTH: <MYQTH>" & vbCr,
+                "Rig: ",
+                "Thanks for the QSO <NAME>, 73 <CALL> de <MYCALL> sk" & vbCr & "<RX>",
+                "btu <CALL> de <MYCALL> kn" & vbCr & "<RX>",
+                "<LOG>", "<LOGCLEAR>", "<CWID>"}
+            Return Enumerable.Range(0, 30).Select(Function(i) If(i < 10, texts(i), "")).ToArray
         End Get
     End Property
 
@@ -114,6 +139,7 @@ Public Class clsSettings
 
     Public Sub fillnewmacros()
         NewMacroId = Enumerable.Range(0, 30).Select(Function(i) "F" & (i Mod 10 + 1).ToString).ToArray
+        NewMacroText = Enumerable.Repeat("", 30).ToArray
     End Sub
 
     ''' <summary>
