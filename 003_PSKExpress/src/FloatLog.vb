@@ -60,10 +60,6 @@ Public Class FloatLog
         Form1.RBMain.Checked = True
         Form1.rbFloat.Enabled = False
         WriteWindowLocation(Me)
-        lblexsent.Visible = Form1.UseSerialNumber
-        lblexrcvd.Visible = Form1.UseSerialNumber
-        txtExRcvd.Visible = Form1.UseSerialNumber
-        txtExSent.Visible = Form1.UseSerialNumber
     End Sub
 
     Private Sub FloatLog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -81,6 +77,11 @@ Public Class FloatLog
         Next
         Form1.rbFloat.Enabled = True
         Call ReadWindowLocation(Me)
+        lblexsent.Visible = Form1.UseSerialNumber
+        lblexrcvd.Visible = Form1.UseSerialNumber
+        txtExRcvd.Visible = Form1.UseSerialNumber
+        txtExSent.Visible = Form1.UseSerialNumber
+        txtExSent.Text = Form1.txtExSent.Text
         If mySettings.AutoFillRST Then
             edrstsnt.Text = "599"
             edrstrcv.Text = "599"

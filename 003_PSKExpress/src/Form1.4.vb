@@ -635,6 +635,7 @@ Partial Public Class Form1
 
 
         MM.wBufferCount = 0
+        btnClear_Click(Me, Nothing)
     End Sub
 
 
