@@ -1,0 +1,92 @@
+Imports PSKExpress
+
+Public Class ContestTests
+    Private ReadOnly tx As String = Path.GetTempFileName
+    Private ReadOnly air As String = Path.GetTempFileName
+
+    Private Function Start() As Form1
+        Dim f As Form1 = StartProgram()
+        Run(Sub()
+                Dim m = CType(f.MM.GetOcx(), MMVARI.Modem)
+                m.TxFile = tx
+                m.AirFile = air
+                f.cboSpeed.SelectedItem = "250.0"
+            End Sub)
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub ContestSerialNumbersCountUpOverLoggedContacts()
+        SaveStation()
+        Dim f As Form1 = Start()
+        Run(Sub()
+                f.ContestSetupToolStripMenuItem.PerformClick()
+                Dim cs As ContestSetup = PSKExpress.My.MyProject.Forms.ContestSetup
+                cs.btn_new.PerformClick()
+                cs.txt_ContestName.Focus()
+                cs.txt_ContestName.Text = "Field Day"
+                cs.txt_DupeFileName.Focus()
+                Assert.Equal("Field_Day.dup", cs.txt_DupeFileName.Text)
+                cs.Close()
+                f.ActivateContestModeToolStripMenuItem.PerformClick()
+                Assert.True(f.lblContestMode.Visible)
+                Dim t = AnswerDialogs(Sub(d)
+                                          d.Controls.OfType(Of TextBox).Single.Text = "7"
+                                          d.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                                      End Sub)
+                f.UseSerialNumberToolStripMenuItem.PerformClick()
+                t.Stop()
+                Assert.True(f.txtExSent.Visible)
+                File.AppendAllText(air, "1000 ur 599 012" & vbLf)
+                Assert.True(WaitFor(Function() f.RxBuffer.Text.Contains("012")))
+                f.RxBuffer.Select(f.RxBuffer.Text.IndexOf("012"), 3)
+                f.LogPopup.Show(f.RxBuffer, New Point(5, 5))
+                f.ExchangeRcvdToolStripMenuItem.PerformClick()
+                f.LogPopup.Close()
+                Assert.Equal("012", f.txtExRcvd.Text)
+                f.edcall.Text = "W2XYZ"
+                f.btnlog.PerformClick()
+                f.edcall.Text = "N5TT"
+                f.btnlog.PerformClick()
+                f.FloatingLogToolStripMenuItem.PerformClick()
+                Dim fl As FloatLog = PSKExpress.My.MyProject.Forms.FloatLog
+                Assert.True(fl.txtExSent.Visible)
+                fl.edcall.Text = "G4AAA"
+                fl.btnLog.PerformClick()
+                Assert.Equal("010", f.txtExSent.Text)
+                fl.Close()
+            End Sub)
+        CloseProgram(f)
+        Dim rows = myData.GetDataTable("select Exchange_Sent, Exchange_Rcvd from MainLog order by pkey", mySettings.DataBaseName, "MainLog").Rows.Cast(Of DataRow)
+        Assert.Equal({"007", "008", "009"}, rows.Select(Function(r) r(0).ToString))
+        Assert.Equal("012", rows(0)(1).ToString)
+    End Sub
+
+    <Fact>
+    Public Sub TxWindowPopupEditsAndPasteSendsToTheModem()
+        SaveStation()
+        Dim f As Form1 = Start()
+        Run(Sub()
+                Clipboard.SetText("CQ TEST")
+                f.mnuTXbufferPaste.PerformClick()
+                Assert.Equal("CQ TEST", f.TxBuffer.Text)
+                f.TxBuffer.Select(3, 4)
+                f.mnuTXBufferCopy.PerformClick()
+                Assert.Equal("TEST", Clipboard.GetText)
+                f.mnuTXBufferDelete.PerformClick()
+                Assert.Equal("CQ ", f.TxBuffer.Text)
+                f.SelectAllToolStripMenuItem.PerformClick()
+                f.mnuTXBufferCut.PerformClick()
+                Assert.Equal("", f.TxBuffer.Text)
+                Assert.Equal("CQ ", Clipboard.GetText)
+                f.TXToolStripMenuItem.PerformClick()
+                f.RXToolStripMenuItem.PerformClick()
+                f.edcall.Text = "W2XYZ"
+                f.edname.Text = "Joe"
+                f.ClearAllToolStripMenuItem.PerformClick()
+                Assert.Equal("", f.edcall.Text & f.edname.Text)
+            End Sub)
+        Assert.Equal({"1000 CQ TEST"}, File.ReadAllLines(tx))
+        CloseProgram(f)
+    End Sub
+End Class
