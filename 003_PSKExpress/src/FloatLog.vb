@@ -263,8 +263,14 @@ Public Class FloatLog
 
         wc = New WebClient
         wc.Headers.Add("user-agent", "Mozilla/4.0 (compatible; MSIE 6.0; Windows NT 5.2; .NET CLR 1.0.3705;)")
-        ' The whole ADIF string, after FlushADIFSymbols, is used as the request address.
-        rs = wc.OpenRead(adif)
+        ' The whole ADIF string, after FlushADIFSymbols, is used as the request address. An
+        ' exception left on this thread would end the program, so no service is shown as well.
+        Try
+            rs = wc.OpenRead(adif)
+        Catch ex As WebException
+            MessageBox.Show("An error has occured sending data to the EQSL server" + vbCrLf + ex.Message, "EQSL Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End Try
         x = New StreamReader(rs)
         st = x.ReadToEnd
         ' Success is judged only by this text in the reply. Anything else is shown to the user.

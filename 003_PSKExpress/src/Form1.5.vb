@@ -592,10 +592,15 @@ Partial Public Class Form1
 
         mysql.closemysql()
 
-        System.Diagnostics.Process.Start(dumpCmd)
-        System.Diagnostics.Process.Start(dumpCmd.Replace("epc", "p070"))
-        System.Diagnostics.Process.Start(dumpCmd.Replace("epc", "tenten"))
-        MessageBox.Show("Update is complete")
+        Dim done As String = "Update is complete"
+        Try
+            System.Diagnostics.Process.Start(dumpCmd)
+            System.Diagnostics.Process.Start(dumpCmd.Replace("epc", "p070"))
+            System.Diagnostics.Process.Start(dumpCmd.Replace("epc", "tenten"))
+        Catch ex As System.ComponentModel.Win32Exception
+            done &= vbCrLf & "The tables were not copied to the other server: " & ex.Message
+        End Try
+        MessageBox.Show(done)
     End Sub
 
 

@@ -93,4 +93,141 @@ Partial Public Class Form1
         Throw New NotImplementedException
     End Sub
 
+#Region "Lookup"
+
+    ''' <summary>
+    ''' Fills the log panel with the record that DoLookup's thread brings, on the window's own
+    ''' thread, and shows it in the lookup window when that is open.
+    ''' </summary>
+    Private Sub LookupEventHandler(ByVal res As tfccrec) Handles oLookup.ThreadComplete
+        If InvokeRequired Then
+            BeginInvoke(New Action(Of tfccrec)(AddressOf LookupEventHandler), res)
+            Exit Sub
+        End If
+        edname.Text = res.firstname
+        cbostate.SelectedItem = res.state
+        cbocounty.SelectedItem = res.county
+        ' Ten Ten and VP values are only filled in on 10M.
+        If cboband.SelectedItem = "10M" Then
+            edtenten.Text = res.tenten
+            edvp.Text = res.vp
+        End If
+        edgrid.Text = res.grid
+        ed070.Text = res.P070
+        edepc.Text = res.EPC
+        edcomments.Text = res.comments
+        If res.grid <> "" Then
+            lblGeo.Text = CInt(MaidenheadLocator.Distance(mySettings.Grid, res.grid)).ToString & " KM @ " & CInt(MaidenheadLocator.Azimuth(mySettings.Grid, res.grid)).ToString & " Degrees"
+            lblGeo.Left = 650 - lblGeo.Width
+        End If
+
+        Dim ctry As String = LocateCountry(GetPrefix(edcall.Text))
+        If ctry <> "NOTHING" Then
+            If ctry = "United States" Then
+                rbus.Checked = True
+                rbus_Click(Me, Nothing)
+            Else
+                rbdx.Checked = True
+                rbdx_Click(Me, Nothing)
+            End If
+            cbocountry.SelectedItem = ctry
+        End If
+
+        LastLookupResults = LookupText(res)
+        If frmlookIsHandleCreated Then MyLookupForm.Process(LastLookupResults)
+    End Sub
+
+    ''' <summary>
+    ''' The record as the lookup window shows it, one item a line.
+    ''' </summary>
+    Private Function LookupText(ByVal res As tfccrec) As String
+        Dim lines As New List(Of String)
+        lines.Add(res.callsign & "  " & res.entityname)
+        lines.Add(If(res.address <> "", res.address, "PO Box " & res.pobox))
+        lines.Add(res.city & " " & res.state & " " & res.zipcode)
+        lines.Add(res.county & "  County " & res.grid)
+        lines.Add("Lat: " & res.latitude & "   Lon: " & res.longitude)
+        lines.Add("TenTen: " & res.tenten & "  VP: " & res.vp)
+        lines.Add("EPC: " & res.EPC & "  070: " & res.P070)
+        lines.Add(res.comments)
+        Return String.Join(vbCrLf, lines)
+    End Function
+
+    Private Sub QuickLookupToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles QuickLookupToolStripMenuItem.Click
+        QuickLook.Show()
+    End Sub
+
+    Private Sub LookupToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LookupToolStripMenuItem.Click
+        If MyLookupForm Is Nothing OrElse MyLookupForm.IsDisposed Then MyLookupForm = New frmlook
+        MyLookupForm.Show()
+        MyLookupForm.Process(LastLookupResults)
+    End Sub
+
+#End Region
+
+#Region "eQSL"
+
+    ''' <summary>
+    ''' The eQSL account and auto-upload; the dialog keeps them in mySettings on OK.
+    ''' </summary>
+    Private Sub EQSLToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EQSLToolStripMenuItem.Click
+        frmeqslvb.ShowDialog()
+    End Sub
+
+#End Region
+
+#Region "Awards"
+
+    ''' <summary>
+    ''' Shows the rows of the current log that sql selects in a new awards window; digital shows
+    ''' its Process Digital Award menu.
+    ''' </summary>
+    Private Sub ShowAward(ByVal name As String, ByVal sql As String, ByVal digital As Boolean)
+        Dim aw As New frmAwards
+        aw.AwardName = name
+        aw.Text = name
+        aw.sql = sql
+        aw.mnuProcessDigital.Visible = digital
+        aw.Show()
+    End Sub
+
+    ''' <summary>
+    ''' One row per country or state worked, the first contact with it. With tentenOnly only
+    ''' contacts with a 10-10 number count.
+    ''' </summary>
+    Private Function AwardSql(ByVal column As String, ByVal tentenOnly As Boolean) As String
+        Dim sql As String = "select " & column & ", callsign, tenten, band, mode, min(date_time) as date_time from " & mySettings.Logname
+        sql &= " where " & column & " <> ''"
+        If tentenOnly Then sql &= " and tenten <> ''"
+        Return sql & " group by " & column & " order by " & column
+    End Function
+
+    Private Sub DXCCToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DXCCToolStripMenuItem.Click
+        ShowAward("ARRL DXCC", AwardSql("country", False), False)
+    End Sub
+
+    Private Sub WASToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WASToolStripMenuItem.Click
+        ShowAward("ARRL WAS", AwardSql("state", False), False)
+    End Sub
+
+    Private Sub DXCCToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DXCCToolStripMenuItem1.Click
+        ShowAward("TenTen DXCC", AwardSql("country", True), False)
+    End Sub
+
+    Private Sub WASToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WASToolStripMenuItem1.Click
+        ShowAward("TenTen WAS", AwardSql("state", True), False)
+    End Sub
+
+    ''' <summary>
+    ''' The 10-10 contacts made in the program's digital modes (PSK, RTTY, MFSK), oldest first,
+    ''' with the columns the award application reads.
+    ''' </summary>
+    Private Sub WorkedToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WorkedToolStripMenuItem.Click
+        Dim sql As String = "select callsign, tenten, state, country, date_time, mode, band from " & mySettings.Logname
+        sql &= " where tenten <> '' and (mode like 'PSK%' or mode like 'RTTY%' or mode like 'MFSK%') order by date_time"
+        ShowAward("TenTen Digital", sql, True)
+    End Sub
+
+#End Region
+
 End Class

@@ -302,8 +302,22 @@ Public Module Module1
         End Try
     End Function
 
+    ''' <summary>
+    ''' Mails the text with the file attached through the SMTP server of the settings (SMTPServer,
+    ''' SMTPPort). On failure LastErrorMsg says why and False is returned.
+    ''' </summary>
     Public Function SendMail(ByVal from As String, ByVal recipient As String, ByVal subject As String, ByVal body As String, ByVal attachment As String) As Boolean
-        Throw New NotImplementedException
+        Try
+            Using msg As New MailMessage(from, recipient, subject, body), smtp As New SmtpClient(mySettings.SMTPServer, mySettings.SMTPPort)
+                If attachment <> "" Then msg.Attachments.Add(New Attachment(attachment))
+                smtp.Send(msg)
+            End Using
+            Return True
+        Catch ex As Exception
+            LastErrorMsg = ex.Message
+            If ex.InnerException IsNot Nothing Then LastErrorMsg &= " " & ex.InnerException.Message
+            Return False
+        End Try
     End Function
 
     Public Function StrToByteArray(ByVal str As String) As Byte()

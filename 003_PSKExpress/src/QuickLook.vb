@@ -10,7 +10,8 @@ Public Class QuickLook
         result = mylookup.LookupCall(TextBox1.Text)
         ' A callsign of "!ERROR" marks a failed lookup, and the panel then stays hidden.
         If result.callsign <> "!ERROR" Then
-            lblFirstName.Text = result.callsign
+            ' An unknown call gives an empty record.
+            lblFirstName.Text = If(result.callsign <> "", result.callsign, TextBox1.Text & " not found")
             lblEntityname.Text = result.entityname
             If result.address <> "" Then
                 lblAddress.Text = result.address

@@ -95,6 +95,8 @@ Public Class clsSettings
 
     <Category("Internet")> Public Property AutoSolar As Boolean = False
     <Category("Internet")> Public Property CheckForupdate As Boolean = False
+    <Category("Internet")> Public Property SMTPServer As String = "localhost"
+    <Category("Internet")> Public Property SMTPPort As Integer = 25
 
     <Category("Macros")> Public Property MacroIndex As Integer = 0
     <Category("Macros")> Public Property MacorBankNames As String()

@@ -33,26 +33,26 @@ Public Class frmAwards
 		If mnuProcessDigital.Visible Then
 			' RowCount equals the number of data rows because user row adding is turned off.
 			rowCount = DataGridView1.RowCount
-			' An entry is enabled only when the grid holds more rows than its Tag, so row Tag - 1
+			' An entry is enabled once the grid holds as many rows as its Tag, so row Tag - 1
 			' exists when its handler reads it.
-			mnu25bar.Enabled = rowCount > 25
-			mnu50bar.Enabled = rowCount > 50
-			mnu75bar.Enabled = rowCount > 75
-			mnu100bar.Enabled = rowCount > 100
-			mnu200bar.Enabled = rowCount > 200
-			mnu300bar.Enabled = rowCount > 300
-			mnu400bar.Enabled = rowCount > 400
-			mnu500bar.Enabled = rowCount > 500
-			mnu600bar.Enabled = rowCount > 600
-			mnu700bar.Enabled = rowCount > 700
-			mnu800bar.Enabled = rowCount > 800
-			mnu900bar.Enabled = rowCount > 900
-			mnu1000bar.Enabled = rowCount > 1000
-			mnu1100bar.Enabled = rowCount > 1100
-			mnu1200bar.Enabled = rowCount > 1200
-			mnu1300bar.Enabled = rowCount > 1300
-			mnu1400bar.Enabled = rowCount > 1400
-			mnu1500bar.Enabled = rowCount > 1500
+			mnu25bar.Enabled = rowCount >= 25
+			mnu50bar.Enabled = rowCount >= 50
+			mnu75bar.Enabled = rowCount >= 75
+			mnu100bar.Enabled = rowCount >= 100
+			mnu200bar.Enabled = rowCount >= 200
+			mnu300bar.Enabled = rowCount >= 300
+			mnu400bar.Enabled = rowCount >= 400
+			mnu500bar.Enabled = rowCount >= 500
+			mnu600bar.Enabled = rowCount >= 600
+			mnu700bar.Enabled = rowCount >= 700
+			mnu800bar.Enabled = rowCount >= 800
+			mnu900bar.Enabled = rowCount >= 900
+			mnu1000bar.Enabled = rowCount >= 1000
+			mnu1100bar.Enabled = rowCount >= 1100
+			mnu1200bar.Enabled = rowCount >= 1200
+			mnu1300bar.Enabled = rowCount >= 1300
+			mnu1400bar.Enabled = rowCount >= 1400
+			mnu1500bar.Enabled = rowCount >= 1500
 		End If
 	End Sub
 	Private Sub btnProcessToFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProcessToFile.Click

@@ -120,8 +120,9 @@ Public Class logtable
         Dim send As Boolean = False
         Dim carg As String
         ' SelectedRow comes from the last right-click, so the context menu acts on the row under
-        ' the mouse.
-        If IsDBNull(dgv.Rows(SelectedRow).Cells("EQSLSentDate").Value) Then
+        ' the mouse. A contact logged by the program holds an empty EQSLSentDate, one imported may
+        ' hold none.
+        If IsDBNull(dgv.Rows(SelectedRow).Cells("EQSLSentDate").Value) OrElse dgv.Rows(SelectedRow).Cells("EQSLSentDate").Value = "" Then
             send = True
         Else
             carg = "The EQSLSentDate field contains the following data > " + dgv.Rows(SelectedRow).Cells("EQSLSentDate").Value
@@ -158,6 +159,9 @@ Public Class logtable
                 ' The sent date is the UTC date as yyyy-MM-dd.
                 dgv.Rows(SelectedRow).Cells("EQSLSentDate").Value = Format(Date.UtcNow, "yyyy-MM-dd")
                 dgv.Rows(SelectedRow).Cells("EQSLSent").Value = 1
+                ' The grid leaves the row in an edit until another row is chosen; ending it here
+                ' puts the marks into the dataset, so Update and closing the window see them.
+                drv.EndEdit()
             End If
         End If
 
