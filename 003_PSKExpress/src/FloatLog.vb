@@ -41,7 +41,7 @@ Public Class FloatLog
     End Sub
 
     Private Sub rbUS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbUS.Click
-        cboCountry.SelectedItem = "UNITED STATES"
+        cboCountry.SelectedItem = "United States"
         cboCountry.Enabled = False
         cboState.Enabled = True
         cboCounty.Enabled = True

@@ -523,10 +523,10 @@ Partial Public Class Form1
                     ' set which combo boxes are enabled.
                     rbus_Click(Me, Nothing)
                     cbocountry.Text = row("country").ToString
-                    ' Columns 8 and 9 are read by position, so this depends on the column order of
-                    ' the log table.
-                    cbostate.SelectedItem = row(8).ToString
-                    cbocounty.SelectedItem = row(9).ToString
+                    cbostate.SelectedItem = row("state").ToString
+                    cbocounty.SelectedItem = row("county").ToString
+                    ' The state puts its own grid in the box; the logged one is kept.
+                    If row("grid").ToString <> "" Then edgrid.Text = row("grid").ToString
                 Else
                     rbdx.Checked = True
                     rbdx_Click(Me, Nothing)

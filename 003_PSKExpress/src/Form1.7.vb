@@ -93,4 +93,58 @@ Partial Public Class Form1
         Throw New NotImplementedException
     End Sub
 
+#Region "Logbook"
+
+    Private Sub cboband_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboband.SelectedIndexChanged
+        mySettings.Band = cboband.SelectedIndex
+    End Sub
+
+    Private Sub mnuFileNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileNew.Click
+        CreateNewDatabase()
+    End Sub
+
+    Private Sub mnuOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpen.Click
+        OpenDataBase()
+    End Sub
+
+    Private Sub ClearCurrentLogToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearCurrentLogToolStripMenuItem.Click
+        myData.ClearTable(mySettings.Logname, mySettings.DataBaseName)
+    End Sub
+
+    Private Sub PreviouslyWorkedToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PreviouslyWorkedToolStripMenuItem.Click
+        pwork.Show()
+        If edcall.Text <> "" Then GetPreviousWork(edcall.Text)
+    End Sub
+
+    ''' <summary>
+    ''' Opens the current log in the log table window, where its rows are edited, filtered and
+    ''' exported.
+    ''' </summary>
+    Private Sub LoogbookToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoogbookToolStripMenuItem.Click
+        Dim lt As New logtable
+        Dim builder As SQLiteCommandBuilder
+
+        With lt
+            .sql = "select * from [" & mySettings.Logname & "] order by `date_time`"
+            .cn = New SQLiteConnection("Data Source=" & mySettings.DataBaseName)
+            .cn.Open()
+            .ds = New DataSet(mySettings.Logname)
+            .da.SelectCommand = New SQLiteCommand(.sql, .cn)
+            .da.Fill(.ds, mySettings.Logname)
+            builder = New SQLiteCommandBuilder(.da)
+
+            .BindingSource1.DataSource = .ds.Tables(mySettings.Logname)
+            .dgv.DataSource = .BindingSource1
+
+            .Show()
+
+            For i As Integer = 0 To .dgv.Columns.Count - 1
+                .cboFilter.Items.Add(.dgv.Columns(i).Name)
+            Next
+            .dgv.Columns("pkey").Visible = False
+        End With
+    End Sub
+
+#End Region
+
 End Class

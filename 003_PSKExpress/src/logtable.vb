@@ -31,6 +31,8 @@ Public Class logtable
 
     Private Sub btnUpdate_Click(sender As Object, e As EventArgs) Handles btnUpdate.Click
         Cursor = Cursors.AppStarting
+        ' The row being edited is still open in the binding source; it is saved too.
+        BindingSource1.EndEdit()
         da.Update(ds, mySettings.Logname)
         Cursor = Cursors.Default
 
