@@ -24,7 +24,7 @@ Public Class ExportType
         Else
             ' Only the picker's date is used; the time is fixed, so the range covers whole days.
             ' Nothing checks that start precedes stop.
-            ExportDateStart = DateTimePicker1.Value.Year.ToString("D4") + "-" + DateTimePicker1.Value.Month.ToString("D2") + "-" + DateTimePicker1.Value.Day.ToString("D2") + " 00:00:01"
+            ExportDateStart = DateTimePicker1.Value.Year.ToString("D4") + "-" + DateTimePicker1.Value.Month.ToString("D2") + "-" + DateTimePicker1.Value.Day.ToString("D2") + " 00:00:00"
             ExportDateStop = DateTimePicker2.Value.Year.ToString("D4") + "-" + DateTimePicker2.Value.Month.ToString("D2") + "-" + DateTimePicker2.Value.Day.ToString("D2") + " 23:59:59"
         End If
     End Sub

@@ -232,7 +232,11 @@ Public Module Module1
             AdifField(sb, "TIME_ON", dt.Substring(11).Replace(":", ""))
         End If
         For Each f As String() In AdifFields
-            AdifField(sb, f(0), value(f(1)))
+            Dim v As String = value(f(1))
+            ' ADIF gives the QSL flags as Y or N and its dates as YYYYMMDD.
+            If f(0) Like "*QSL_SENT" Or f(0) Like "*QSL_RCVD" Then v = If(v = "1", "Y", If(v = "", "", "N"))
+            If f(0) Like "*QSL?DATE" Then v = v.Replace("-", "")
+            AdifField(sb, f(0), v)
         Next
         Return sb.ToString & "<EOR>"
     End Function

@@ -60,7 +60,7 @@ Public Class logtable
             If .ShowDialog() = DialogResult.OK Then
                 fileName = .FileName
                 ExportDGVToCSV(fileName, dgv, True, ",")
-                mySettings.LastPath = IO.Path.GetFullPath(.FileName)
+                mySettings.LastPath = IO.Path.GetDirectoryName(IO.Path.GetFullPath(.FileName))
             End If
 
         End With
@@ -77,9 +77,8 @@ Public Class logtable
             If .ShowDialog() = DialogResult.OK Then
                 fileName = .FileName
 
-                ' A null filter becomes an empty string, and an empty expression selects every row
-                ' of the first table.
-                Dim adifRows As DataRow() = ds.Tables(0).Select(If(filter, String.Empty).Replace("%", ""))
+                ' The rows the grid shows, through its filter and in its order.
+                Dim adifRows As DataRow() = BindingSource1.List.Cast(Of DataRowView).Select(Function(v) v.Row).ToArray
                 For Each r As DataRow In adifRows
                     adifData.Add(DoRowToADIF(r))
                 Next
