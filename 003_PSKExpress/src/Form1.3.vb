@@ -219,11 +219,11 @@ Partial Public Class Form1
             Else
                 myrig.Rig_CIVAddress = "00"
             End If
-            ' A True result from open is handled as a failure: CAT stays off and the labels and
-            ' check box below are left as they were.
+            ' A nonzero status from open is a failure: CAT stays off, and so do the check box and
+            ' labels below.
             If myrig.open() Then
                 CATEnable = False
-                Exit Sub
+                state = False
             Else
                 myrig.Start()
                 Dim modelists As String = RadioModeList(radiotype.ToString)

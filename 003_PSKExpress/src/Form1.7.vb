@@ -93,4 +93,42 @@ Partial Public Class Form1
         Throw New NotImplementedException
     End Sub
 
+#Region "Rig control"
+
+    ''' <summary>
+    ''' After each good poll, shows the rig's frequency in MHz and its mode, selects the band the
+    ''' frequency lies in and, when asked, puts the frequency on the waterfall scale.
+    ''' </summary>
+    Private Sub ShowRigStatus(ByVal status As Integer) Handles myrig.PollStatus
+        If status <> 0 Then Exit Sub
+        Dim mhz As Double = myrig.Rig_Frequency / 1000000
+        lblFreq.Text = mhz.ToString("0.000###")
+        lblMode.Text = myrig.Rig_Mode
+        cboband.SelectedIndex = GetBand(mhz)
+        If mnuShowRadioFreq.Checked Then mmv.dwFreqHz = myrig.Rig_Frequency
+    End Sub
+
+    ''' <summary>
+    ''' Enter tunes the rig to the frequency typed in MHz and hides the box; text that is not a
+    ''' frequency changes nothing.
+    ''' </summary>
+    Private Sub edFreqEnter_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles edFreqEnter.KeyUp
+        If e.KeyCode <> Keys.Enter Then Exit Sub
+        Dim mhz As Double
+        If Not Double.TryParse(edFreqEnter.Text, mhz) OrElse mhz <= 0 Then Exit Sub
+        myrig.Rig_Frequency = mhz * 1000000
+        edFreqEnter.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' The radio is set up in the program settings; the CI-V addresses of the radios are shown
+    ''' beside them.
+    ''' </summary>
+    Private Sub RadioControlToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioControlToolStripMenuItem.Click
+        frmCIV.Show()
+        ProgramToolStripMenuItem_Click(Me, Nothing)
+    End Sub
+
+#End Region
+
 End Class

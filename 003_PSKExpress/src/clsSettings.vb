@@ -32,7 +32,7 @@ Public Class clsSettings
     <Category("Lookup")> Public Property CDDrive As String = ""
     <Category("Lookup")> Public Property FCCLocation As String = ""
 
-    <Category("Radio")> Public Property RadioType As Integer = 0
+    <Category("Radio"), TypeConverter(GetType(RadioTypeConverter))> Public Property RadioType As Integer = 0
     <Category("Radio")> Public Property RadioPort As String = ""
     <Category("Radio")> Public Property RadioBaud As Integer = 9600
     <Category("Radio")> Public Property RadioDataBits As Integer = 8

@@ -1,3 +1,5 @@
+Imports System.ComponentModel
+
 ''' <summary>
 ''' The Program settings dialog: every setting in a property grid. OK keeps what was typed,
 ''' Cancel keeps the old values.
@@ -34,4 +36,36 @@ Public Class userConfig
         mySettings = edited
         mySettings.WriteData()
     End Sub
+End Class
+
+''' <summary>
+''' Shows RadioType, an index into RadioList, as its "model,maker model" entry and offers the
+''' entries of RadioList to choose from.
+''' </summary>
+Public Class RadioTypeConverter
+    Inherits Int32Converter
+
+    Public Overrides Function GetStandardValuesSupported(ByVal context As ITypeDescriptorContext) As Boolean
+        Return True
+    End Function
+
+    Public Overrides Function GetStandardValuesExclusive(ByVal context As ITypeDescriptorContext) As Boolean
+        Return True
+    End Function
+
+    Public Overrides Function GetStandardValues(ByVal context As ITypeDescriptorContext) As StandardValuesCollection
+        Return New StandardValuesCollection(Enumerable.Range(0, RadioList.Length).ToArray)
+    End Function
+
+    Public Overrides Function ConvertTo(ByVal context As ITypeDescriptorContext, ByVal culture As Globalization.CultureInfo, ByVal value As Object, ByVal destinationType As Type) As Object
+        If destinationType Is GetType(String) AndAlso TypeOf value Is Integer AndAlso CInt(value) >= 0 AndAlso CInt(value) < RadioList.Length Then
+            Return RadioList(CInt(value))
+        End If
+        Return MyBase.ConvertTo(context, culture, value, destinationType)
+    End Function
+
+    Public Overrides Function ConvertFrom(ByVal context As ITypeDescriptorContext, ByVal culture As Globalization.CultureInfo, ByVal value As Object) As Object
+        If TypeOf value Is String AndAlso RadioList.Contains(CStr(value)) Then Return Array.IndexOf(RadioList, value)
+        Return MyBase.ConvertFrom(context, culture, value)
+    End Function
 End Class
