@@ -138,7 +138,11 @@ Public Class DXCluster
             ' Any button other than left opens the editor.
             cmd = ClusterMacros(CInt(DirectCast(sender, Button).Tag)).Split("|")(1)
 
-            Cluster.SendData(cmd & vbCrLf)
+            If isTNC Then
+                tnc.WriteData(cmd & vbCrLf)
+            Else
+                Cluster.SendData(cmd & vbCrLf)
+            End If
 
         Else
             ClusterMacroEditorvb.MacroId = CInt(DirectCast(sender, Button).Tag)

@@ -131,4 +131,21 @@ Partial Public Class Form1
 
 #End Region
 
+#Region "DX cluster"
+
+    ''' <summary>
+    ''' Opens the DX cluster window where it was last closed; DX Spot sends through it while it is
+    ''' open.
+    ''' </summary>
+    Private Sub DXClusterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DXClusterToolStripMenuItem.Click
+        If Not DXCluster.Visible Then
+            DXCluster.StartPosition = FormStartPosition.Manual
+            DXCluster.SetBounds(mySettings.DXClusterFormLeft, mySettings.DXClusterFormTop, mySettings.DXClusterFormWidth, mySettings.DXClusterFormHeight)
+        End If
+        DXCluster.Show()
+        mnuOptionsDXSpot.Enabled = True
+    End Sub
+
+#End Region
+
 End Class

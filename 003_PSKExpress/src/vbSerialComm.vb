@@ -129,8 +129,9 @@ Public Class vbSerialComm
     End Sub
 
     Private Sub ShowData(ByVal msg As String)
-        If fDisplayWindow Is Nothing Then Exit Sub
-        ' A shown window is written on its own thread.
+        ' What the line gives after the window is closed (the empty read of the port closing) is
+        ' dropped; a shown window is written on its own thread.
+        If fDisplayWindow Is Nothing OrElse fDisplayWindow.IsDisposed Then Exit Sub
         If fDisplayWindow.InvokeRequired Then
             fDisplayWindow.BeginInvoke(New Action(Of String)(AddressOf Display), msg)
         Else
