@@ -383,11 +383,15 @@ Partial Public Class Form1
                 ai = filesolar.Split(" ")(6)
                 ' In some layouts field 6 is the literal label rather than the value, so the next
                 ' field is taken instead.
-                If ai = "A-Index" Then
+                If ai = "A-index" Then
                     ai = filesolar.Split(" ")(7)
                 End If
                 filesolar = splitdata(4)
                 ki = filesolar.Split(" ")(10)
+                ' With "estimated planetary" before K-index the value is one field later.
+                If ki = "was" Then
+                    ki = filesolar.Split(" ")(11)
+                End If
                 filesolar = splitdata(1)
                 splitdata = filesolar.Split(":")
                 ' Skips the leading space after the colon and keeps up to 20 characters of the

@@ -148,4 +148,71 @@ Partial Public Class Form1
 
 #End Region
 
+#Region "Internet, help and the tray"
+
+    ''' <summary>
+    ''' Fetches the program's data files as a zip from the update server, unpacks them into
+    ''' CommonFolder and reads them again.
+    ''' </summary>
+    Private Sub UpdateDatafileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpdateDatafileToolStripMenuItem.Click
+        Dim localFile As String = IO.Path.Combine(TempFolder, "pskexpress_data.zip")
+        ftp.Hostname = "ftp.updates.example"
+        ftp.Username = "ftpuser"
+        ftp.Password = "YOUR_FTP_PASSWORD"
+        If Not ftp.Download("/files/pskexpress_data.zip", localFile, True) Then
+            MessageBox.Show("The data files could not be downloaded: " & LastErrorMsg, "Update Datafile", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
+        Dim zip As New ICSharpCode.SharpZipLib.Zip.FastZip
+        zip.ExtractZip(localFile, cf1, "")
+        ReadData()
+        ReadModeList()
+    End Sub
+
+    Private Sub CheckPropNETToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckPropNETToolStripMenuItem.Click
+        ShowInWebBrowser("http://www.propnet.org")
+    End Sub
+
+    ''' <summary>
+    ''' The help is a page in CommonFolder.
+    ''' </summary>
+    Private Sub ContentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContentsToolStripMenuItem.Click
+        ShowInWebBrowser(CommonFolder & "help.html")
+    End Sub
+
+    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
+        With My.Application.Info
+            MessageBox.Show(.ProductName & " " & .Version.ToString & vbCrLf & .Copyright & vbCrLf & vbCrLf & .Description, "About " & .Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End With
+    End Sub
+
+    Private Sub RegisterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RegisterToolStripMenuItem.Click
+        Dim reg As New Register
+        reg.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' A minimized window leaves the task bar for the notification area, whose menu brings it back
+    ''' or ends the program. Restore shows the window while it is still minimized, so a window
+    ''' whose icon is already shown stays.
+    ''' </summary>
+    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        If WindowState = FormWindowState.Minimized And Not NotifyIcon1.Visible Then
+            NotifyIcon1.Visible = True
+            Hide()
+        End If
+    End Sub
+
+    Private Sub RestoreToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RestoreToolStripMenuItem.Click
+        Show()
+        WindowState = FormWindowState.Normal
+        NotifyIcon1.Visible = False
+    End Sub
+
+    Private Sub ExitToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem1.Click
+        Close()
+    End Sub
+
+#End Region
+
 End Class

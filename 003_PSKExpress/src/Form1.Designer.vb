@@ -1063,7 +1063,6 @@ Partial Class Form1
         '
         'RegisterToolStripMenuItem
         '
-        Me.RegisterToolStripMenuItem.Enabled = False
         Me.RegisterToolStripMenuItem.Image = CType(resources.GetObject("RegisterToolStripMenuItem.Image"), System.Drawing.Image)
         Me.RegisterToolStripMenuItem.Name = "RegisterToolStripMenuItem"
         Me.RegisterToolStripMenuItem.Size = New System.Drawing.Size(177, 22)
