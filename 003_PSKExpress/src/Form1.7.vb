@@ -323,6 +323,44 @@ Partial Public Class Form1
 
 #End Region
 
+#Region "Rig control"
+
+    ''' <summary>
+    ''' After each good poll, shows the rig's frequency in MHz and its mode, selects the band the
+    ''' frequency lies in and, when asked, puts the frequency on the waterfall scale.
+    ''' </summary>
+    Private Sub ShowRigStatus(ByVal status As Integer) Handles myrig.PollStatus
+        If status <> 0 Then Exit Sub
+        Dim mhz As Double = myrig.Rig_Frequency / 1000000
+        lblFreq.Text = mhz.ToString("0.000###")
+        lblMode.Text = myrig.Rig_Mode
+        cboband.SelectedIndex = GetBand(mhz)
+        If mnuShowRadioFreq.Checked Then mmv.dwFreqHz = myrig.Rig_Frequency
+    End Sub
+
+    ''' <summary>
+    ''' Enter tunes the rig to the frequency typed in MHz and hides the box; text that is not a
+    ''' frequency changes nothing.
+    ''' </summary>
+    Private Sub edFreqEnter_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles edFreqEnter.KeyUp
+        If e.KeyCode <> Keys.Enter Then Exit Sub
+        Dim mhz As Double
+        If Not Double.TryParse(edFreqEnter.Text, mhz) OrElse mhz <= 0 Then Exit Sub
+        myrig.Rig_Frequency = mhz * 1000000
+        edFreqEnter.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' The radio is set up in the program settings; the CI-V addresses of the radios are shown
+    ''' beside them.
+    ''' </summary>
+    Private Sub RadioControlToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioControlToolStripMenuItem.Click
+        frmCIV.Show()
+        ProgramToolStripMenuItem_Click(Me, Nothing)
+    End Sub
+
+#End Region
+
 #Region "Logbook"
 
     Private Sub cboband_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboband.SelectedIndexChanged
@@ -780,6 +818,90 @@ Partial Public Class Form1
         If et.cbUpdateEQSL.Checked Then markSent("EQSL")
         If et.cbUpdateLOTW.Checked Then markSent("LOTW")
         MessageBox.Show(dt.Rows.Count.ToString & " records saved as: " & sfd.FileName, "Export", MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+#End Region
+
+#Region "DX cluster"
+
+    ''' <summary>
+    ''' Opens the DX cluster window where it was last closed; DX Spot sends through it while it is
+    ''' open.
+    ''' </summary>
+    Private Sub DXClusterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DXClusterToolStripMenuItem.Click
+        If Not DXCluster.Visible Then
+            DXCluster.StartPosition = FormStartPosition.Manual
+            DXCluster.SetBounds(mySettings.DXClusterFormLeft, mySettings.DXClusterFormTop, mySettings.DXClusterFormWidth, mySettings.DXClusterFormHeight)
+        End If
+        DXCluster.Show()
+        mnuOptionsDXSpot.Enabled = True
+    End Sub
+
+#End Region
+
+#Region "Internet, help and the tray"
+
+    ''' <summary>
+    ''' Fetches the program's data files as a zip from the update server, unpacks them into
+    ''' CommonFolder and reads them again.
+    ''' </summary>
+    Private Sub UpdateDatafileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpdateDatafileToolStripMenuItem.Click
+        Dim localFile As String = IO.Path.Combine(TempFolder, "pskexpress_data.zip")
+        ftp.Hostname = "ftp.updates.example"
+        ftp.Username = "ftpuser"
+        ftp.Password = "YOUR_FTP_PASSWORD"
+        If Not ftp.Download("/files/pskexpress_data.zip", localFile, True) Then
+            MessageBox.Show("The data files could not be downloaded: " & LastErrorMsg, "Update Datafile", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
+        Dim zip As New ICSharpCode.SharpZipLib.Zip.FastZip
+        zip.ExtractZip(localFile, cf1, "")
+        ReadData()
+        ReadModeList()
+    End Sub
+
+    Private Sub CheckPropNETToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckPropNETToolStripMenuItem.Click
+        ShowInWebBrowser("http://www.propnet.org")
+    End Sub
+
+    ''' <summary>
+    ''' The help is a page in CommonFolder.
+    ''' </summary>
+    Private Sub ContentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContentsToolStripMenuItem.Click
+        ShowInWebBrowser(CommonFolder & "help.html")
+    End Sub
+
+    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
+        With My.Application.Info
+            MessageBox.Show(.ProductName & " " & .Version.ToString & vbCrLf & .Copyright & vbCrLf & vbCrLf & .Description, "About " & .Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End With
+    End Sub
+
+    Private Sub RegisterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RegisterToolStripMenuItem.Click
+        Dim reg As New Register
+        reg.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' A minimized window leaves the task bar for the notification area, whose menu brings it back
+    ''' or ends the program. Restore shows the window while it is still minimized, so a window
+    ''' whose icon is already shown stays.
+    ''' </summary>
+    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        If WindowState = FormWindowState.Minimized And Not NotifyIcon1.Visible Then
+            NotifyIcon1.Visible = True
+            Hide()
+        End If
+    End Sub
+
+    Private Sub RestoreToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RestoreToolStripMenuItem.Click
+        Show()
+        WindowState = FormWindowState.Normal
+        NotifyIcon1.Visible = False
+    End Sub
+
+    Private Sub ExitToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem1.Click
+        Close()
     End Sub
 
 #End Region
