@@ -190,7 +190,9 @@ Public Class RegistrationAndTrayTests
     <Fact>
     Public Sub MinimizedWindowGoesToTheTrayAndComesBackOrEnds()
         SaveStation()
-        Dim wm As Process = Process.Start(New ProcessStartInfo("jwm") With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardError = True})
+        Dim rc As String = Path.GetTempFileName
+        File.WriteAllText(rc, "<JWM/>")
+        Dim wm As Process = Process.Start(New ProcessStartInfo("jwm", "-f " & rc) With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardError = True})
         Try
             Threading.Thread.Sleep(1000)
             Dim f As Form1 = StartProgram()
