@@ -215,4 +215,22 @@ Public Class RegistrationAndTrayTests
         Assert.Equal("2", GetSetting("PSKExpress", "ConfigFile", "NewConfig", ""))
         Assert.Empty(Unexpected)
     End Sub
+    <Fact>
+    Public Sub AboutShowsTheProgramsNameVersionAndCopyright()
+        SaveStation()
+        Dim about As String = ""
+        Dim f As Form1 = StartProgram()
+        Run(Sub()
+                Dim t = AnswerDialogs(Sub(d)
+                                          about = d.Text & ": " & CStr(Field(d, "msgbox_text"))
+                                          d.Close()
+                                      End Sub)
+                f.AboutToolStripMenuItem.PerformClick()
+                t.Stop()
+            End Sub)
+        CloseProgram(f)
+        Assert.StartsWith("About PSKExpress: PSK Express 1.0.0.0", about)
+        Assert.Contains("Copyright", about)
+    End Sub
+
 End Class

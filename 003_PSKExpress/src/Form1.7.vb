@@ -865,10 +865,10 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' The help is a page in CommonFolder.
+    ''' The help is a page in CommonFolder, handed to the browser as a file address.
     ''' </summary>
     Private Sub ContentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContentsToolStripMenuItem.Click
-        ShowInWebBrowser(CommonFolder & "help.html")
+        ShowInWebBrowser(New Uri(CommonFolder & "help.html").AbsoluteUri)
     End Sub
 
     Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
