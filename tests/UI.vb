@@ -131,6 +131,9 @@ Public Module UI
         Run(Sub()
                 f.Close()
                 PSKExpress.My.MyProject.Forms.Form1 = Nothing
+                ' The closed windows' fonts are finalized now, while this thread draws nothing.
+                GC.Collect()
+                GC.WaitForPendingFinalizers()
             End Sub)
         Dim seen As List(Of String) = Unexpected.ToList
         Unexpected.Clear()
