@@ -216,4 +216,21 @@ Public Class LogbookTests
         Assert.Equal("Hawaii", LocateCountry(GetPrefix("KH6ABC")))
         Assert.Equal("NOTHING", LocateCountry(GetPrefix("QQ9ZZ")))
     End Sub
+    <Fact>
+    Public Sub LogPanelFontsAndColoursApplyAndLast()
+        SaveStation()
+        Dim s As New clsSettings
+        s.ReadData()
+        s.LogLabelFont = SerializeFontObject(New Font(FontFamily.GenericSansSerif, 12, FontStyle.Bold))
+        s.LogTextBoxFontColor = Color.Red.ToArgb
+        s.WriteData()
+        Dim f As Form1 = StartProgram()
+        Run(Sub()
+                Assert.Equal(12, f.lblCallSign.Font.Size)
+                Assert.True(f.lblGrid.Font.Bold)
+                Assert.Equal(Color.Red.ToArgb, f.edcall.ForeColor.ToArgb)
+            End Sub)
+        CloseProgram(f)
+    End Sub
+
 End Class
