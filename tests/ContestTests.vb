@@ -5,14 +5,7 @@ Public Class ContestTests
     Private ReadOnly air As String = Path.GetTempFileName
 
     Private Function Start() As Form1
-        Dim f As Form1 = StartProgram()
-        Run(Sub()
-                Dim m = CType(f.MM.GetOcx(), MMVARI.Modem)
-                m.TxFile = tx
-                m.AirFile = air
-                f.cboSpeed.SelectedItem = "250.0"
-            End Sub)
-        Return f
+        Return StartOnAir(tx, air)
     End Function
 
     <Fact>

@@ -5,18 +5,8 @@ Public Class TransmitTests
     Private ReadOnly tx As String = Path.GetTempFileName
     Private ReadOnly air As String = Path.GetTempFileName
 
-    ''' <summary>
-    ''' The program with the modem's air and tx files fresh and PSK250 chosen.
-    ''' </summary>
     Private Function Start() As Form1
-        Dim f As Form1 = StartProgram()
-        Run(Sub()
-                Dim m = CType(f.MM.GetOcx(), MMVARI.Modem)
-                m.TxFile = tx
-                m.AirFile = air
-                f.cboSpeed.SelectedItem = "250.0"
-            End Sub)
-        Return f
+        Return StartOnAir(tx, air)
     End Function
 
     Private Function Sent() As String()

@@ -127,6 +127,20 @@ Public Module UI
         Return f
     End Function
 
+    ''' <summary>
+    ''' The program with the modem's air and tx files given and PSK250 chosen.
+    ''' </summary>
+    Public Function StartOnAir(ByVal tx As String, ByVal air As String) As Form1
+        Dim f As Form1 = StartProgram()
+        Run(Sub()
+                Dim m = CType(f.MM.GetOcx(), MMVARI.Modem)
+                m.TxFile = tx
+                m.AirFile = air
+                f.cboSpeed.SelectedItem = "250.0"
+            End Sub)
+        Return f
+    End Function
+
     Public Sub CloseProgram(ByVal f As Form1)
         Run(Sub()
                 f.Close()
