@@ -232,5 +232,30 @@ Public Class RegistrationAndTrayTests
         Assert.StartsWith("About PSKExpress: PSK Express 1.0.0.0", about)
         Assert.Contains("Copyright", about)
     End Sub
+    <Fact>
+    Public Sub HelpContentsAndPropNetCallTheBrowser()
+        ' No browser opens here (Mono runs no opener for an address): Process.Start fails, and its
+        ' error shows that ShowInWebBrowser made the call.
+        SaveStation()
+        Dim f As Form1 = StartProgram()
+        Dim errors As New List(Of Exception)
+        Run(Sub()
+                For Each item As ToolStripMenuItem In {f.ContentsToolStripMenuItem, f.CheckPropNETToolStripMenuItem}
+                    Try
+                        item.PerformClick()
+                    Catch ex As Exception
+                        errors.Add(ex)
+                    End Try
+                Next
+            End Sub)
+        CloseProgram(f)
+        Assert.Equal(2, errors.Count)
+        Assert.All(errors, Sub(ex)
+                               Assert.IsType(Of ComponentModel.Win32Exception)(ex)
+                               Assert.Matches("Process\.Start \(System\.String fileName\).*\n.*Form1\.ShowInWebBrowser", ex.StackTrace)
+                           End Sub)
+        Assert.True(File.Exists(CommonFolder & "help.html"))
+        Assert.Empty(Unexpected)
+    End Sub
 
 End Class
