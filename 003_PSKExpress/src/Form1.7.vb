@@ -510,10 +510,7 @@ Partial Public Class Form1
         ed070.Text = res.P070
         edepc.Text = res.EPC
         edcomments.Text = res.comments
-        If res.grid <> "" Then
-            lblGeo.Text = CInt(MaidenheadLocator.Distance(mySettings.Grid, res.grid)).ToString & " KM @ " & CInt(MaidenheadLocator.Azimuth(mySettings.Grid, res.grid)).ToString & " Degrees"
-            lblGeo.Left = 650 - lblGeo.Width
-        End If
+        PostBearingDistance()
 
         Dim ctry As String = LocateCountry(GetPrefix(edcall.Text))
         If ctry <> "NOTHING" Then
