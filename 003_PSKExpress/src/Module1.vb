@@ -105,9 +105,7 @@ Public Module Module1
     End Sub
 
     Public Function ReadCounty(ByVal state As String) As String()
-        Dim fn As String = CommonFolder & "county" & Path.DirectorySeparatorChar & state & ".txt"
-        If Not FileExists(fn) Then Return New String() {}
-        Return File.ReadAllLines(fn).Where(Function(l) l.Trim <> "").ToArray
+        Return ReadLines("county" & Path.DirectorySeparatorChar & state & ".txt")
     End Function
 
     ''' <summary>
