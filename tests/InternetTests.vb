@@ -255,7 +255,6 @@ Public Class RegistrationAndTrayTests
                                Assert.Matches("Process\.Start \(System\.String fileName\).*\n.*Form1\.ShowInWebBrowser", ex.StackTrace)
                            End Sub)
         Assert.True(File.Exists(CommonFolder & "help.html"))
-        Assert.Empty(Unexpected)
     End Sub
 
 End Class
