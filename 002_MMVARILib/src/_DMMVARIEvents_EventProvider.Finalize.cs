@@ -6,6 +6,16 @@ namespace MMVARILib {
     internal sealed partial class _DMMVARIEvents_EventProvider {
         
         /// <summary>
+        /// Releases the wrapper's reference to a COM connection point; a managed one (the modem
+        /// stand-in's) holds none, and ReleaseComObject refuses it.
+        /// </summary>
+        private static void ReleaseConnectionPoint(object connectionPoint) {
+            if (System.Runtime.InteropServices.Marshal.IsComObject(connectionPoint)) {
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(connectionPoint);
+            }
+        }
+
+        /// <summary>
         /// Unadvises every sink still advised and drops the connection point, so the next add
         /// looks it up again. Dispose calls it; it is a plain method, not the destructor.
         /// </summary>

@@ -135,7 +135,7 @@ namespace MMVARILib {
                                 }
                                 // The last sink is gone. Release the wrapper's reference and null
                                 // both fields so the next add runs Init again.
-                                if (Marshal.IsComObject(m_ConnectionPoint)) Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                ReleaseConnectionPoint(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -198,7 +198,7 @@ namespace MMVARILib {
                                 }
                                 // Reached only when this FFT sink was the sole entry in the whole
                                 // list.
-                                if (Marshal.IsComObject(m_ConnectionPoint)) Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                ReleaseConnectionPoint(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -256,7 +256,7 @@ namespace MMVARILib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                if (Marshal.IsComObject(m_ConnectionPoint)) Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                ReleaseConnectionPoint(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -315,7 +315,7 @@ namespace MMVARILib {
                                 }
                                 // The connection point is released only after its last cookie has
                                 // been unadvised.
-                                if (Marshal.IsComObject(m_ConnectionPoint)) Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                ReleaseConnectionPoint(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -373,7 +373,7 @@ namespace MMVARILib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                if (Marshal.IsComObject(m_ConnectionPoint)) Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                ReleaseConnectionPoint(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -430,7 +430,7 @@ namespace MMVARILib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                if (Marshal.IsComObject(m_ConnectionPoint)) Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                ReleaseConnectionPoint(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -487,7 +487,7 @@ namespace MMVARILib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                if (Marshal.IsComObject(m_ConnectionPoint)) Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                ReleaseConnectionPoint(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -544,7 +544,7 @@ namespace MMVARILib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                if (Marshal.IsComObject(m_ConnectionPoint)) Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                ReleaseConnectionPoint(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -600,7 +600,7 @@ namespace MMVARILib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                if (Marshal.IsComObject(m_ConnectionPoint)) Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                ReleaseConnectionPoint(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -656,7 +656,7 @@ namespace MMVARILib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                if (Marshal.IsComObject(m_ConnectionPoint)) Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                ReleaseConnectionPoint(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -713,7 +713,7 @@ namespace MMVARILib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                if (Marshal.IsComObject(m_ConnectionPoint)) Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                ReleaseConnectionPoint(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -770,7 +770,7 @@ namespace MMVARILib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                if (Marshal.IsComObject(m_ConnectionPoint)) Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                ReleaseConnectionPoint(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -827,7 +827,7 @@ namespace MMVARILib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                if (Marshal.IsComObject(m_ConnectionPoint)) Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                ReleaseConnectionPoint(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -885,7 +885,7 @@ namespace MMVARILib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                if (Marshal.IsComObject(m_ConnectionPoint)) Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                ReleaseConnectionPoint(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -941,7 +941,7 @@ namespace MMVARILib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                if (Marshal.IsComObject(m_ConnectionPoint)) Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                ReleaseConnectionPoint(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
