@@ -198,7 +198,8 @@ Public Class TransmitTests
                 Assert.Contains("CQ de W2XYZ FN42", f.RxBuffer.Text)
                 For Each word In {"W2XYZ", "FN42"}
                     f.RxBuffer.Select(f.RxBuffer.Text.IndexOf(word), word.Length)
-                    f.LogPopup.Show(f.RxBuffer, New Point(5, 5))
+                    RightClick(f.RxBuffer)
+                    Assert.True(f.LogPopup.Visible)
                     If word = "FN42" Then f.GridSquareToolStripMenuItem.PerformClick() Else f.CallToolStripMenuItem.PerformClick()
                     f.LogPopup.Close()
                 Next

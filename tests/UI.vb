@@ -157,6 +157,27 @@ Public Module UI
     ''' <summary>
     ''' A field of the program's object that the program keeps to itself.
     ''' </summary>
+    ''' <summary>
+    ''' A right-click on the text box: the mouse's button-down and button-up messages. Mono's own
+    ''' edit menu of a text box holds this thread while it is open; it is closed after a second
+    ''' and kept in Unexpected.
+    ''' </summary>
+    Public Sub RightClick(ByVal box As TextBox)
+        Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 1000}
+        AddHandler t.Tick, Sub()
+                               t.Stop()
+                               Unexpected.Add(box.Name & "'s own edit menu")
+                               Dim tracker As Object = GetType(Menu).GetField("tracker", flags).GetValue(Field(box, "menu"))
+                               tracker.GetType.GetMethod("Deactivate", flags).Invoke(tracker, Nothing)
+                           End Sub
+        t.Start()
+        For Each msg As Integer In {&H204, &H205}
+            GetType(Control).GetMethod("WndProc", flags).Invoke(box, {Message.Create(box.Handle, msg, New IntPtr(If(msg = &H204, 2, 0)), New IntPtr(5 Or 5 << 16))})
+        Next
+        t.Stop()
+    End Sub
+
     Public Function Field(ByVal o As Object, ByVal name As String) As Object
         Return o.GetType.GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(o)
     End Function

@@ -128,6 +128,10 @@ Partial Public Class Form1
 
         MenuStrip1.Renderer = New clsMenuRenderer
         ToolStrip1.Renderer = New clsToolStripRender
+        ' Mono gives a text box its own edit menu, which a right-click opens before the box's
+        ' ContextMenuStrip; with that menu set to Nothing, the RX and TX pop-ups open.
+        RxBuffer.ContextMenu = Nothing
+        TxBuffer.ContextMenu = Nothing
 
         ' Turns off the WinForms cross-thread check for every control in the process.
         System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
