@@ -108,6 +108,31 @@ Public Class LogbookTests
     End Sub
 
     <Fact>
+    Public Sub LogbookDeleteThenUpdateAddsNoEmptyRowAndExportStillWorks()
+        SaveStation()
+        Dim out As String = TempFile(".adi")
+        Dim f As Form1 = StartProgram()
+        Run(Sub()
+                LogContact(f, "K1ABC")
+                LogContact(f, "W2XYZ")
+                f.LoogbookToolStripMenuItem.PerformClick()
+                Dim lt As logtable = Application.OpenForms.OfType(Of logtable).Single
+                lt.dgv.Focus()
+                lt.dgv.CurrentCell = lt.dgv.Rows(1).Cells("callsign")
+                lt.dgv.Rows(1).Selected = True
+                ' The Delete key, as the keyboard's WM_KEYDOWN message.
+                GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lt.dgv, {Message.Create(lt.dgv.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero)})
+                lt.btnUpdate.PerformClick()
+                Dim t = Answers("No", out, "OK")
+                lt.ToolStripButton1.PerformClick()
+                t.Stop()
+            End Sub)
+        Assert.Equal({"K1ABC"}, LogRows.Rows.Cast(Of DataRow).Select(Function(r) r("callsign")))
+        Assert.Contains("<CALL:5>K1ABC", File.ReadAllText(out))
+        CloseProgram(f)
+    End Sub
+
+    <Fact>
     Public Sub NewDatabaseStartsEmptyAndOpenDatabaseGoesBack()
         SaveStation()
         Dim first As String = mySettings.DataBaseName

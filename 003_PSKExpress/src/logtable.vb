@@ -31,8 +31,10 @@ Public Class logtable
 
     Private Sub btnUpdate_Click(sender As Object, e As EventArgs) Handles btnUpdate.Click
         Cursor = Cursors.AppStarting
-        ' The row being edited is still open in the binding source; it is saved too.
-        BindingSource1.EndEdit()
+        ' The row being edited is still open in the binding source; it is saved too, unless it is
+        ' the grid's new row and nobody filled it in.
+        Dim current As DataRowView = TryCast(BindingSource1.Current, DataRowView)
+        If current IsNot Nothing AndAlso current.IsNew AndAlso current.Row.ItemArray.All(Function(v) IsDBNull(v)) Then BindingSource1.CancelEdit() Else BindingSource1.EndEdit()
         da.Update(ds, mySettings.Logname)
         Cursor = Cursors.Default
 
