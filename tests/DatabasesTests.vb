@@ -22,4 +22,23 @@ Public Class DatabasesTests
             End Sub)
         CloseProgram(f)
     End Sub
+
+    <Fact>
+    Public Sub StateAndPrefixTablesOpenInWindowsOfTheirOwn()
+        SaveStation()
+        Dim f As Form1 = StartProgram()
+        Run(Sub()
+                f.StateToolStripMenuItem.PerformClick()
+                f.PrefixToolStripMenuItem.PerformClick()
+                Dim names = Application.OpenForms.OfType(Of logtable).Select(Function(lt) lt.ds.DataSetName)
+                Assert.Equal({"Prefix", "State"}, names.OrderBy(Function(n) n))
+                Dim prefix As logtable = Application.OpenForms.OfType(Of logtable).Single(Function(lt) lt.ds.DataSetName = "Prefix")
+                Assert.True(prefix.dgv.RowCount > 1)
+                Assert.False(prefix.dgv.Columns("pkey").Visible)
+                For Each lt In Application.OpenForms.OfType(Of logtable).ToList
+                    lt.Close()
+                Next
+            End Sub)
+        CloseProgram(f)
+    End Sub
 End Class

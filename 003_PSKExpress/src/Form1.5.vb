@@ -669,7 +669,7 @@ Partial Public Class Form1
         Dim builder As SQLiteCommandBuilder
         Dim i As Integer
 
-        With My.Forms.logtable
+        With lt
             .sql = "select * from state order by `name`"
             .cn = New SQLiteConnection("Data Source=" & PKDB & ";Version=3;New=True;Compress=True")
             .cn.Open()
@@ -696,7 +696,7 @@ Partial Public Class Form1
         Dim builder As SQLiteCommandBuilder
         Dim i As Integer
 
-        With My.Forms.logtable
+        With lt
             .sql = "select * from prefix order by `old`"
             .cn = New SQLiteConnection("Data Source=" & PKDB & ";Version=3;New=True;Compress=True")
             .cn.Open()
