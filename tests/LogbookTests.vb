@@ -220,14 +220,17 @@ Public Class LogbookTests
                 f.cboband.SelectedItem = "10M"
                 f.FloatingLogToolStripMenuItem.PerformClick()
                 Dim fl As FloatLog = PSKExpress.My.MyProject.Forms.FloatLog
-                fl.rbUS.PerformClick()
                 fl.cboState.SelectedItem = "CT"
                 fl.edcall.Text = "K1ABC"
                 fl.edname.Text = "Bob"
+                ' Each report goes into the box that stands under its label.
+                Dim under = Function(label As String) fl.GroupBox5.Controls.OfType(Of TextBox).OrderBy(Function(b) Math.Abs(b.Left - fl.GroupBox5.Controls.OfType(Of Label).Single(Function(l) l.Text = label).Left)).First
+                under("RptSnt").Text = "579"
+                under("RptRcv").Text = "559"
                 fl.btnLog.PerformClick()
             End Sub)
         Dim r As DataRow = LogRows.Rows.Cast(Of DataRow).Single
-        Assert.Equal({"K1ABC", "Bob", "10M", "PSK31", "United States", "CT"}, {r("callsign"), r("name"), r("band"), r("mode"), r("country"), r("state")})
+        Assert.Equal({"K1ABC", "Bob", "579", "559", "10M", "PSK31", "United States", "CT"}, {r("callsign"), r("name"), r("rstsnt"), r("rstrcv"), r("band"), r("mode"), r("country"), r("state")})
         CloseProgram(f)
     End Sub
 

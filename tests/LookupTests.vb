@@ -75,6 +75,25 @@ Public Class LookupTests
     End Sub
 
     <Fact>
+    Public Sub FloatingLogLookupFillsItsPanelOnTheWindowsThread()
+        Dim f As Form1 = StartWithLookup()
+        Run(Sub()
+                f.FloatingLogToolStripMenuItem.PerformClick()
+                Dim fl As FloatLog = PSKExpress.My.MyProject.Forms.FloatLog
+                Dim filledOn As Threading.Thread = Nothing
+                AddHandler fl.edname.TextChanged, Sub() filledOn = Threading.Thread.CurrentThread
+                fl.edcall.Focus()
+                fl.edcall.Text = "w2xyz"
+                fl.edname.Focus()
+                Assert.True(WaitFor(Function() fl.edname.Text = "Mary"))
+                Assert.Same(Threading.Thread.CurrentThread, filledOn)
+                Assert.Equal({"FN32cp", "NY", "2345", "United States"}, {fl.edgrid.Text, fl.cboState.Text, fl.edepc.Text, fl.cboCountry.Text})
+                fl.Close()
+            End Sub)
+        CloseProgram(f)
+    End Sub
+
+    <Fact>
     Public Sub QuickLookupShowsARecordAndSaysWhenThereIsNone()
         Dim f As Form1 = StartWithLookup()
         Run(Sub()

@@ -340,7 +340,7 @@ Partial Class FloatLog
         Me.cboCountry.Name = "cboCountry"
         Me.cboCountry.Size = New System.Drawing.Size(121, 21)
         Me.cboCountry.TabIndex = 7
-        Me.cboCountry.Text = "UNITED STATES"
+        Me.cboCountry.Text = "United States"
         '
         'cboBand
         '
@@ -380,17 +380,17 @@ Partial Class FloatLog
         '
         'edrstsnt
         '
-        Me.edrstsnt.Location = New System.Drawing.Point(206, 24)
+        Me.edrstsnt.Location = New System.Drawing.Point(156, 24)
         Me.edrstsnt.Name = "edrstsnt"
         Me.edrstsnt.Size = New System.Drawing.Size(48, 20)
-        Me.edrstsnt.TabIndex = 3
+        Me.edrstsnt.TabIndex = 2
         '
         'edrstrcv
         '
-        Me.edrstrcv.Location = New System.Drawing.Point(156, 24)
+        Me.edrstrcv.Location = New System.Drawing.Point(206, 24)
         Me.edrstrcv.Name = "edrstrcv"
         Me.edrstrcv.Size = New System.Drawing.Size(48, 20)
-        Me.edrstrcv.TabIndex = 2
+        Me.edrstrcv.TabIndex = 3
         '
         'edname
         '

@@ -155,6 +155,10 @@ Public Class FloatLog
     End Sub
 
     Public Sub LookupEventHandler(ByVal res As tfccrec) Handles oLookup.ThreadComplete
+        If InvokeRequired Then
+            BeginInvoke(New Action(Of tfccrec)(AddressOf LookupEventHandler), res)
+            Exit Sub
+        End If
         Dim grid, Dist, az, pcall As String
         Dim Pfixes As String
         Dim ctry As String
