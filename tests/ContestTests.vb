@@ -13,14 +13,7 @@ Public Class ContestTests
         SaveStation()
         Dim f As Form1 = Start()
         Run(Sub()
-                f.ContestSetupToolStripMenuItem.PerformClick()
-                Dim cs As ContestSetup = PSKExpress.My.MyProject.Forms.ContestSetup
-                cs.btn_new.PerformClick()
-                cs.txt_ContestName.Focus()
-                cs.txt_ContestName.Text = "Field Day"
-                cs.txt_DupeFileName.Focus()
-                Assert.Equal("Field_Day.dup", cs.txt_DupeFileName.Text)
-                cs.Close()
+                Assert.False(f.ContestSetupToolStripMenuItem.Enabled)
                 f.ActivateContestModeToolStripMenuItem.PerformClick()
                 Assert.True(f.lblContestMode.Visible)
                 Dim t = AnswerDialogs(Sub(d)

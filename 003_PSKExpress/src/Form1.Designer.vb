@@ -551,6 +551,7 @@ Partial Class Form1
         '
         'ContestSetupToolStripMenuItem
         '
+        Me.ContestSetupToolStripMenuItem.Enabled = False
         Me.ContestSetupToolStripMenuItem.Name = "ContestSetupToolStripMenuItem"
         Me.ContestSetupToolStripMenuItem.Size = New System.Drawing.Size(174, 22)
         Me.ContestSetupToolStripMenuItem.Text = "Contest Setup"
