@@ -98,9 +98,28 @@ Public Class EqslTests
                 t.Stop()
                 Assert.Equal({"K1ABC", "secret", "Home"}, {mySettings.EQSLuser, mySettings.EQSLPass, mySettings.EQSLQTHName})
                 Assert.True(mySettings.EQSLAutoUpload)
-                LogContact(f)
-                Assert.True(WaitFor(Function() Stored.Contains("<CALL:5>W2XYZ<NAME:4>Mary"), 15))
+                For n As Integer = 1 To 3
+                    LogContact(f)
+                    Dim count As Integer = n
+                    Assert.True(WaitFor(Function() Stored.Split({"<CALL:5>W2XYZ<NAME:4>Mary"}, StringSplitOptions.None).Length = count + 1, 15))
+                Next
                 Assert.Contains("<COMMENT:9>a <b> & c", Stored)
+                ' A fourth with a wrong password is refused, and the Logbook still sends.
+                Dim said As New List(Of String)
+                t = AnswerDialogs(Sub(d)
+                                      said.Add(CStr(Field(d, "msgbox_text")))
+                                      d.DialogResult = DialogResult.OK
+                                  End Sub)
+                mySettings.EQSLPass = "wrong"
+                LogContact(f)
+                Assert.True(WaitFor(Function() said.Count = 1, 15))
+                Assert.Contains("No match on EQSL_USER/EQSL_PSWD", said(0))
+                mySettings.EQSLPass = "secret"
+                Dim lt As logtable = OpenLogbook()
+                SendRow(lt, 0)
+                Assert.Equal(5, Stored.Split({"<CALL:5>W2XYZ"}, StringSplitOptions.None).Length)
+                lt.Close()
+                t.Stop()
             End Sub)
         CloseProgram(f)
     End Sub

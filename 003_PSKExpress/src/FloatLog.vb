@@ -278,6 +278,8 @@ Public Class FloatLog
         End Try
         x = New StreamReader(rs)
         st = x.ReadToEnd
+        ' Closing the reply frees its connection; only two to one host are open at a time.
+        x.Close()
         ' Success is judged only by this text in the reply. Anything else is shown to the user.
         If Not st.Contains("1 records added") Then
             str = "An error has occured sending data to the EQSL server" + vbCrLf
