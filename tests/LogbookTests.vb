@@ -121,7 +121,7 @@ Public Class LogbookTests
                 lt.dgv.CurrentCell = lt.dgv.Rows(1).Cells("callsign")
                 lt.dgv.Rows(1).Selected = True
                 ' The Delete key, as the keyboard's WM_KEYDOWN message.
-                GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lt.dgv, {Message.Create(lt.dgv.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero)})
+                Send(lt.dgv, &H100, Keys.Delete, 0)
                 lt.btnUpdate.PerformClick()
                 Dim t = Answers("No", out, "OK")
                 lt.ToolStripButton1.PerformClick()

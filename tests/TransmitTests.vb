@@ -22,8 +22,7 @@ Public Class TransmitTests
     ''' </summary>
     Private Sub Type(ByVal box As TextBox, ByVal text As String)
         For Each c As Char In text
-            Dim m As Message = Message.Create(box.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)
-            GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {m})
+            Send(box, &H102, AscW(c), 0)
         Next
     End Sub
 

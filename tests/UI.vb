@@ -172,10 +172,16 @@ Public Module UI
                                tracker.GetType.GetMethod("Deactivate", flags).Invoke(tracker, Nothing)
                            End Sub
         t.Start()
-        For Each msg As Integer In {&H204, &H205}
-            GetType(Control).GetMethod("WndProc", flags).Invoke(box, {Message.Create(box.Handle, msg, New IntPtr(If(msg = &H204, 2, 0)), New IntPtr(5 Or 5 << 16))})
-        Next
+        Send(box, &H204, 2, 5 Or 5 << 16)
+        Send(box, &H205, 0, 5 Or 5 << 16)
         t.Stop()
+    End Sub
+
+    ''' <summary>
+    ''' A window message, as the keyboard or the mouse gives it, handled by the control.
+    ''' </summary>
+    Public Sub Send(ByVal c As Control, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer)
+        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {Message.Create(c.Handle, msg, New IntPtr(wParam), New IntPtr(lParam))})
     End Sub
 
     Public Function Field(ByVal o As Object, ByVal name As String) As Object
