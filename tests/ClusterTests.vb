@@ -28,6 +28,12 @@ Public Class ClusterTests
                     Dim dx As DXCluster = PSKExpress.My.MyProject.Forms.DXCluster
                     Assert.Equal(New Rectangle(100, 100, 700, 500), dx.Bounds)
                     Assert.True(WaitFor(Function() dx.rxBuffer.Text.Contains("Hello K1ABC")))
+                    ' Short replies that hold "DX de" or a <call> are no spots and are passed over.
+                    For Each line In {"talk <W1AW>", "hello DX de"}
+                        dx.txbuffer.Text = line & vbCrLf
+                        Raise(dx.txbuffer, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                        Assert.True(WaitFor(Function() dx.rxBuffer.Text.Contains("not known: " & line)))
+                    Next
                     f.edcall.Text = "JA1XYZ"
                     f.mnuOptionsDXSpot.PerformClick()
                     Dim spot As dxspot = Application.OpenForms.OfType(Of dxspot).Single
@@ -41,7 +47,15 @@ Public Class ClusterTests
                     Raise(dx.txbuffer, "OnKeyUp", New KeyEventArgs(Keys.Enter))
                     Assert.True(WaitFor(Function() dx.ListView1.Items.Count = 2))
                     Assert.Equal({"JA1XYZ", "14070.5", Date.UtcNow.ToString("dd-MMM-yyyy"), "PSK31 loud", "K1ABC"}, RowOf(dx.ListView1.Items(1), 0, 1, 2, 4, 5))
-                    dx.ListView1.Items(0).Selected = True
+                    ' A spot that arrives in two pieces is listed once it is whole.
+                    Dim receive = Sub(text As String) GetType(DXCluster).GetMethod("cluster_Receive", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dx, {text, text.Length, ""})
+                    Dim spot2 As String = "DX de " & "W1AW:".PadRight(10) & " " & "14074.0".PadLeft(8) & " " & "DL1XX".PadRight(13) & " " & "FT8 loud".PadRight(24) & "      1200Z"
+                    receive(spot2.Substring(0, 30))
+                    WaitFor(Function() False, 0.5)
+                    receive(spot2.Substring(30) & vbCrLf)
+                    Assert.True(WaitFor(Function() dx.ListView1.Items.Count = 3))
+                    Assert.Equal({"DL1XX", "14074.0", "1200Z", "FT8 loud", "W1AW"}, RowOf(dx.ListView1.Items(0), 0, 1, 3, 4, 5))
+                    dx.ListView1.Items(1).Selected = True
                     Assert.True(WaitFor(Function() f.lblFreq.Text = "14.0705"))
                     Raise(f.cbCATEnable, "OnClick", EventArgs.Empty)
                     dx.Close()

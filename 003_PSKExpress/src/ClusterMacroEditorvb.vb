@@ -17,10 +17,10 @@ Public Class ClusterMacroEditorvb
         ReadWindowLocation(Me)
 
 
-        ' Each entry has the form "ID|text". If an entry has no bar, index 1 throws. Any text
-        ' after a second bar is dropped.
+        ' Each entry has the form "ID|text". If an entry has no bar, index 1 throws. The text
+        ' keeps any further bar.
         TextBoxMacroID.Text = ClusterMacros(MacroId).Split("|")(0)
-        TextBoxMacroText.Text = ClusterMacros(MacroId).Split("|")(1)
+        TextBoxMacroText.Text = ClusterMacros(MacroId).Split(New Char() {"|"c}, 2)(1)
 
         ChangeColors()
 

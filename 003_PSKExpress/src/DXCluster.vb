@@ -136,7 +136,7 @@ Public Class DXCluster
         If e.Button = Windows.Forms.MouseButtons.Left Then
             ' Tag holds the zero-based index into ClusterMacros; each entry is "label|command".
             ' Any button other than left opens the editor.
-            cmd = ClusterMacros(CInt(DirectCast(sender, Button).Tag)).Split("|")(1)
+            cmd = ClusterMacros(CInt(DirectCast(sender, Button).Tag)).Split(New Char() {"|"c}, 2)(1)
 
             If isTNC Then
                 tnc.WriteData(cmd & vbCrLf)
@@ -195,16 +195,16 @@ Public Class DXCluster
 
     ''' <summary>
     ''' Each tick parses and removes only the first buffered line, so a burst of spots drains at one
-    ''' line per tick.
+    ''' line per tick. The last entry is the line still being received and waits for its end.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Dim temp(5) As String
-        If ShowDXBuffer.Length > 0 Then
+        If ShowDXBuffer.Length > 1 Then
             Dim tempLine As String = ShowDXBuffer(0).Trim(Chr(13)).Trim(Chr(10)).Trim(Chr(13))
 
-            ' Relies on the fixed-column "DX de" layout; a line shorter than 75 characters makes
-            ' Substring throw.
-            If tempLine.Contains("DX de") And tempLine.Trim(" ").Length > 0 And Not tempLine.Contains("->") Then
+            ' Relies on the fixed-column "DX de" layout; a shorter line is not a spot and is only
+            ' removed.
+            If tempLine.Contains("DX de") And tempLine.Trim(" ").Length > 0 And tempLine.Length >= 75 And Not tempLine.Contains("->") Then
                 ' These lines carry a time but no date, so today's UTC date is used.
                 temp(2) = Date.UtcNow.ToString("dd-MMM-yyyy")
                 temp(3) = tempLine.Substring(70, 5).Trim(" ")
@@ -216,7 +216,7 @@ Public Class DXCluster
                 ' Live spots go to the top of the list; listing lines below go to the bottom.
                 FillListView(temp, 1)
 
-            ElseIf tempLine.Contains("<") And tempLine.Contains(">") And tempLine.Trim(" ").Length > 0 And Not tempLine.Contains("->") Then
+            ElseIf tempLine.Contains("<") And tempLine.Contains(">") And tempLine.Trim(" ").Length > 0 And tempLine.Length >= 65 And Not tempLine.Contains("->") Then
                 temp(0) = tempLine.Substring(10, 11).Trim(" ")
                 temp(1) = tempLine.Substring(0, 9).Trim(" ")
                 temp(2) = tempLine.Substring(22, 11).Trim(" ")
@@ -239,8 +239,9 @@ Public Class DXCluster
         If e.IsSelected = True Then
             Dim f As Double
             ' The Frequency column is multiplied by 1000 before tuning, e.g. 14074.0 becomes
-            ' 14074000. Text that is not numeric throws here.
-            f = e.Item.SubItems(1).Text
+            ' 14074000. The dot is the decimal separator whatever the culture; text that is not
+            ' numeric throws here.
+            f = Double.Parse(e.Item.SubItems(1).Text, Globalization.CultureInfo.InvariantCulture)
             If CATEnable Then
                 Form1.myrig.Rig_Frequency = f * 1000
             End If
