@@ -5,6 +5,20 @@ Imports PSKExpress
 ''' windows; helpers shared with ImportExportTests.
 ''' </summary>
 Public Module LogHelpers
+    <Runtime.InteropServices.DllImport("libc")>
+    Private Function readlink(ByVal path As String, ByVal buf As Byte(), ByVal size As IntPtr) As IntPtr
+    End Function
+
+    ''' <summary>
+    ''' The files this process holds open.
+    ''' </summary>
+    Public Function OpenFiles() As String()
+        Return Directory.GetFiles("/proc/self/fd").Select(Function(fd)
+                                                              Dim buf(4095) As Byte
+                                                              Return Text.Encoding.UTF8.GetString(buf, 0, Math.Max(0, readlink(fd, buf, New IntPtr(buf.Length)).ToInt32))
+                                                          End Function).ToArray
+    End Function
+
     ''' <summary>
     ''' A new file name in a folder of its own, which a file dialog lists quickly.
     ''' </summary>
@@ -88,6 +102,8 @@ Public Class LogbookTests
                 f.cbocountry.SelectedItem = "Germany"
                 LogContact(f, "DL1XYZ", "Hans")
                 LogContact(f, "")
+                ' Each statement closes its connection again.
+                Assert.DoesNotContain(mySettings.DataBaseName, OpenFiles)
                 f.LoogbookToolStripMenuItem.PerformClick()
                 lt = Application.OpenForms.OfType(Of logtable).Single
             End Sub)

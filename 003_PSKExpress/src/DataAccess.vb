@@ -53,15 +53,15 @@ Public Class DataAccess
     Public Function GetDataTable(ByVal sql As String, ByVal database As String, ByVal logname As String) As DataTable
         Dim ds As New DataTable()
         Try
-            Dim cnn As New SQLite.SQLiteConnection("Data Source=" & database)
-            cnn.Open()
-            Dim mycommand As New SQLite.SQLiteCommand(cnn)
-            mycommand.CommandText = sql
-            Dim reader As SQLiteDataReader = mycommand.ExecuteReader()
-            ds.Load(reader)
-            ds.TableName = logname
-            reader.Close()
-            cnn.Close()
+            Using cnn As New SQLite.SQLiteConnection("Data Source=" & database), mycommand As New SQLite.SQLiteCommand(cnn)
+                cnn.Open()
+                mycommand.CommandText = sql
+                Dim reader As SQLiteDataReader = mycommand.ExecuteReader()
+                ds.Load(reader)
+                ds.TableName = logname
+                reader.Close()
+                cnn.Close()
+            End Using
         Catch ex As Exception
             Dim msg As New ExceptionHandler
             msg.msg2.Text = ex.Message
@@ -89,12 +89,15 @@ Public Class DataAccess
             msg.msg2.Text = ex.Message
             msg.TextBox1.Text = ex.StackTrace
             msg.ShowDialog()
+        Finally
+            mycommand.Dispose()
+            cnn.Close()
         End Try
         Return 0
     End Function
 
     ''' <summary>
-    ''' Has no Try, so SQL errors reach the caller. Returns "" both when no row comes back and when
+    ''' Has no Catch, so SQL errors reach the caller. Returns "" both when no row comes back and when
     ''' the value is NULL.
     ''' </summary>
     Public Function ExecuteScalar(ByVal sql As String, ByVal database As String) As String
@@ -104,9 +107,14 @@ Public Class DataAccess
         Dim mycommand As New SQLite.SQLiteCommand(cnn)
         mycommand.CommandText = sql
 
-        Dim result = mycommand.ExecuteScalar()
-        If result IsNot Nothing AndAlso Not IsDBNull(result) Then Return (result.ToString)
-        Return ""
+        Try
+            Dim result = mycommand.ExecuteScalar()
+            If result IsNot Nothing AndAlso Not IsDBNull(result) Then Return (result.ToString)
+            Return ""
+        Finally
+            mycommand.Dispose()
+            cnn.Close()
+        End Try
     End Function
 
     ''' <summary>
@@ -255,6 +263,9 @@ Public Class DataAccess
             msg.TextBox1.Text = ex.StackTrace
             msg.ShowDialog()
             Return (False)
+        Finally
+            mycommand.Dispose()
+            cnn.Close()
         End Try
 
     End Function
