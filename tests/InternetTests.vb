@@ -53,8 +53,12 @@ Public Class InternetTests
                 Assert.True(WaitFor(Function() f.lblKindex.Text = "2"))
                 Assert.Equal({"152", "6", "2024 Mar 04 2110 UTC"}, {f.lblFlux.Text, f.lblAIndex.Text, f.lblSolarDate.Text})
                 sites.Put("ftpdir/latest/wwv.txt", Wwv.Replace("152", "68").Replace("estimated planetary A-index 6", "mid-latitude A-index 3").Replace("estimated planetary K-index", "mid-latitude K-index").Replace("was 2.", "was 1 (4 nT)."))
+                ' The labels are set on the window's thread.
+                Dim setOn As Threading.Thread = Nothing
+                AddHandler f.lblFlux.TextChanged, Sub() setOn = Threading.Thread.CurrentThread
                 f.UpdateSolarForcastToolStripMenuItem.PerformClick()
                 Assert.True(WaitFor(Function() f.lblKindex.Text = "1"))
+                Assert.Same(Threading.Thread.CurrentThread, setOn)
                 Assert.Equal({"68", "3"}, {f.lblFlux.Text, f.lblAIndex.Text})
             End Sub)
         CloseProgram(f)
@@ -72,6 +76,30 @@ Public Class InternetTests
                 t.Stop()
             End Sub)
         Assert.Equal("You have the latest version", Field(seen.Single, "msgbox_text"))
+        ' An update whose file is not served is reported, and the program goes on.
+        sites.Put("files/pskexpressversion.txt", "9.9.8")
+        Dim said As New List(Of String)
+        Run(Sub()
+                Dim stuck As New System.Windows.Forms.Timer With {.Interval = 10000}
+                AddHandler stuck.Tick, Sub()
+                                           stuck.Stop()
+                                           Throw New TimeoutException("the download never ended")
+                                       End Sub
+                Dim t = AnswerDialogs(Sub(d)
+                                          If TypeOf d Is UpdateDialog Then
+                                              stuck.Start()
+                                              CType(d, UpdateDialog).OK_Button.PerformClick()
+                                          Else
+                                              said.Add(CType(d, PSKExpress.ExceptionHandler).msg2.Text)
+                                              d.Close()
+                                          End If
+                                      End Sub)
+                f.CheckForUpdateToolStripMenuItem.PerformClick()
+                t.Stop()
+                stuck.Stop()
+            End Sub)
+        Assert.DoesNotContain("never ended", said.Single)
+        Assert.False(f.IsDisposed)
         sites.Put("files/pskexpressversion.txt", "9.9.9")
         SaveInstaller(Path.Combine(sites.Root, "files"), "pskexpress_update_999.exe")
         Dim installed As String = Path.Combine(TempFolder, "pskexpress_update_999.exe")

@@ -94,11 +94,11 @@ Partial Public Class Form1
 
             Dim startInfo As ProcessStartInfo = New ProcessStartInfo(mySettings.FCCLocation)
             startInfo.WindowStyle = ProcessWindowStyle.Minimized
-            Process.Start(mySettings.FCCLocation)
+            Process.Start(startInfo)
 
         Catch ex As Exception
             Dim msg As String
-            If ex.Message = "The system cannot find the file specified" Then
+            If Not fl.Exists Then
                 mySettings.LookUpType = 0
                 msg = "The system was unable to find " & mySettings.FCCLocation
                 msg = msg & ".  The lookup options have been set to NONE.  Please correct the location of the FCClookup file"
@@ -188,9 +188,10 @@ Partial Public Class Form1
                         ftp.Username = "ftpuser"
                         ftp.Password = "YOUR_FTP_PASSWORD"
                         Dim result As Boolean = ftp.Download(query, localFile, True)
-                        While result = False
-                            Application.DoEvents()
-                        End While
+                        ' A failed download is reported by the handler below.
+                        If result = False Then
+                            Throw New IOException(LastErrorMsg)
+                        End If
 
                         'Ok, the file should be downloaded now.  Time to install the file
                         System.Diagnostics.Process.Start(localFile)
@@ -203,6 +204,7 @@ Partial Public Class Form1
                     ManualUpdateCheck = False
                 End If
             End If
+            AppVersionHttp.GetResponse().Close()
         Catch ex As Exception
 
             'Catch all exception Handler
@@ -354,6 +356,7 @@ Partial Public Class Form1
             Dim theFile As String = opdlg.FileName
             Dim reader As StreamReader = File.OpenText(theFile)
             Dim textString As String = reader.ReadToEnd
+            reader.Close()
             Dim b As Byte
             For Each c As Char In textString
                 b = CByte(Asc(c))
