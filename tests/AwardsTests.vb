@@ -156,14 +156,22 @@ Public Class AwardsTests
     <Fact>
     Public Sub NoPrintsTheApplicationOnTheDefaultPrinter()
         SaveStation()
-        AddContacts(DigitalContacts(25))
+        AddContacts(DigitalContacts(200))
         ' cups-pdf writes into the PDF folder of the user's home as the system knows it.
         Dim home As String = File.ReadAllLines("/etc/passwd").Select(Function(l) l.Split(":"c)).First(Function(p) p(0) = Environment.UserName)(5)
         Dim before As Date = Date.Now
         Dim f As Form1 = StartProgram()
         Run(Sub()
                 Dim aw As frmAwards = OpenAward(f.WorkedToolStripMenuItem)
-                Dim t = AnswerDialogs(Sub(d) d.DialogResult = DialogResult.No)
+                ' The entries from 200 up ask first too, and Cancel sends nothing.
+                Dim said As New List(Of String)
+                Dim t = AnswerDialogs(Sub(d)
+                                          said.Add(d.Text)
+                                          d.DialogResult = DialogResult.Cancel
+                                      End Sub)
+                aw.mnu200bar.PerformClick()
+                Assert.Equal({"Process Application"}, said)
+                t = AnswerDialogs(Sub(d) d.DialogResult = DialogResult.No)
                 aw.mnu25bar.PerformClick()
                 t.Stop()
                 aw.Close()

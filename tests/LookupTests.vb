@@ -88,6 +88,11 @@ Public Class LookupTests
                 Assert.True(WaitFor(Function() fl.edname.Text = "Mary"))
                 Assert.Same(Threading.Thread.CurrentThread, filledOn)
                 Assert.Equal({"FN32cp", "NY", "2345", "United States"}, {fl.edgrid.Text, fl.cboState.Text, fl.edepc.Text, fl.cboCountry.Text})
+                ' The longest prefix gives the country.
+                fl.edcall.Focus()
+                fl.edcall.Text = "KH6ZZZ"
+                fl.edname.Focus()
+                Assert.True(WaitFor(Function() fl.cboCountry.Text = "Hawaii"))
                 fl.Close()
             End Sub)
         CloseProgram(f)

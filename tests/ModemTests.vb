@@ -75,6 +75,15 @@ Public Class ModemTests
                 Assert.Equal("45.45", f.cboSpeed.Text.Trim)
                 f.cboSpeed.SelectedItem = "75.0"
                 Assert.Equal(75.0, f.MM.dblSpeed(0))
+                ' The listed speeds are read the same where a comma is the decimal separator.
+                Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                Try
+                    f.cboSpeed.SelectedItem = "45.45"
+                    Assert.Equal(45.45, f.MM.dblSpeed(0))
+                Finally
+                    Threading.Thread.CurrentThread.CurrentCulture = culture
+                End Try
                 f.cboMode.SelectedItem = "CW"
                 Assert.Equal("bpsk", f.MM.strMode(0))
                 Assert.False(f.cboSpeed.Visible)

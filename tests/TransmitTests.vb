@@ -80,9 +80,12 @@ Public Class TransmitTests
     <Fact>
     Public Sub EmptyMacroSendsNothing()
         SaveStation()
+        ' A saved index inside a bank opens that bank.
+        mySettings.MacroIndex = 47
+        mySettings.WriteData()
         Dim f As Form1 = Start()
         Run(Sub()
-                f.cboMacroBanks.SelectedIndex = 4
+                Assert.Equal(4, f.cboMacroBanks.SelectedIndex)
                 Assert.Equal("F1", f.btnMacro0.Text)
                 Mouse(f.btnMacro0, MouseButtons.Left)
                 Assert.False(f.MM.bTX)

@@ -188,9 +188,9 @@ Public Class FloatLog
         pcall = edcall.Text
         Dim ln As Integer = pcall.Length
         pcall = pcall.Substring(0, ln)
-        ' Tries ever shorter prefixes of the callsign, e.g. K1ABC, K1AB, K1A, K1, K. The loop does
-        ' not stop on a match, so each shorter matching prefix sets the country again and the last
-        ' one checked wins. It ends once ln reaches 0.
+        ' Tries ever shorter prefixes of the callsign, e.g. K1ABC, K1AB, K1A, K1, K. The longest
+        ' prefix with a country wins, so KH6 gives Hawaii before K gives the United States. It ends
+        ' once ln reaches 0.
         While ln > 0
             If pfx.Contains(pcall) Then
                 Pfixes = pfx.Item(pcall)
@@ -208,6 +208,7 @@ Public Class FloatLog
                         rbdx_Click(Me, Nothing)
                         cboCountry.SelectedItem = ctry
                     End If
+                    Exit While
                 End If
             End If
             ln -= 1

@@ -322,9 +322,8 @@ Partial Public Class Form1
         cboMacroBanks.Items.Clear()
         cboMacroBanks.Items.AddRange(mySettings.MacorBankNames)
 
-        ' VB "/" yields a Double and CInt rounds to even, so the bank index is rounded, not
-        ' truncated: MacroIndex 14 gives 1, 15 gives 2, 25 gives 2.
-        cboMacroBanks.SelectedIndex = CInt(mySettings.MacroIndex / 10)
+        ' Integer division gives the bank of ten that holds MacroIndex: 14 and 15 give 1.
+        cboMacroBanks.SelectedIndex = mySettings.MacroIndex \ 10
 
         ChangeColors()
         SplashScreen1.Close()

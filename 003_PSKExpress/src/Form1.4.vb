@@ -227,6 +227,7 @@ Partial Public Class Form1
             ds = New DataSet(mySettings.Logname)
             dadapter.SelectCommand = New SQLiteCommand(q, Connection)
             dadapter.Fill(ds, mySettings.Logname)
+            Connection.Close()
 
             ''Creata a data form
             With dform

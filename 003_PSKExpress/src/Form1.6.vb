@@ -6,7 +6,7 @@ Partial Public Class Form1
 
     Dim pskspeeds() As String = {"15.625", "20.0", "31.25", "62.5", "93.75", "125.0", "250.0"}
     Dim rttyspeeds() As String = {"45.45", "75.0", "110.0"}
-    Dim mfskspeeds() As String = {"3.9063", "7.8125", "10.767", "15.625", "21.533", "32.25", "32.0", "62.5"}
+    Dim mfskspeeds() As String = {"3.9063", "7.8125", "10.767", "15.625", "21.533", "31.25", "32.0", "62.5"}
 
     Private ftp As New FTPclient
     Private LastLookupResults As String = ""
@@ -152,7 +152,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub cboSpeed_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboSpeed.SelectedIndexChanged
-        MM.dblSpeed(0) = cboSpeed.SelectedItem
+        ' Val reads the listed speeds with a dot as the decimal separator whatever the culture.
+        MM.dblSpeed(0) = Val(cboSpeed.SelectedItem)
     End Sub
 
 End Class

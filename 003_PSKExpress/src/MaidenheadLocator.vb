@@ -24,7 +24,7 @@ Public Class MaidenheadLocator
         ''' </summary>
         ''' <returns>String coordinates</returns>
         Public Overrides Function ToString() As String
-            Return [Long].ToString(".") + If([Long] >= 0, "N", "S") + " " + Lat.ToString(".") + If(Lat >= 0, "E", "W")
+            Return Lat.ToString(".") + If(Lat >= 0, "N", "S") + " " + [Long].ToString(".") + If([Long] >= 0, "E", "W")
         End Function
 
         ''' <summary>
@@ -299,9 +299,8 @@ Public Class MaidenheadLocator
     Public Shared Function Num(ByVal x As Double) As Numbers
         Dim f As Numbers
 
-        ' CInt rounds to nearest rather than truncating, so fp can be negative: 2.7 gives ip 3 and
-        ' fp -0.3.
-        f.ip = CInt(x)
+        ' The whole part is truncated, so 2.7 gives ip 2 and fp 0.7.
+        f.ip = CInt(Fix(x))
         f.fp = x - f.ip
 
         Return f

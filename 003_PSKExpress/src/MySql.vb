@@ -10,6 +10,7 @@ Module mysql
         Try
             Dim cmd As New Global.MySql.Data.MySqlClient.MySqlCommand(sql, conn)
             cmd.ExecuteNonQuery()
+            Return True
         Catch ex As Global.MySql.Data.MySqlClient.MySqlException
             MessageBox.Show(ex.Message)
         End Try

@@ -56,8 +56,8 @@ Public Class PTTPort
     End Sub
 
     Public Sub Toggle(ByVal state As Boolean)
-        ' A port name of "NONE", in any letter case, turns keying off.
-        If fCOMPort.ToUpper = "NONE" Then Exit Sub
+        ' A port name of "NONE", in any letter case, turns keying off; unkeying still closes the port.
+        If state And fCOMPort.ToUpper = "NONE" Then Exit Sub
         If state Then
             ' PortName cannot be changed on an open port. Changes to COMPort, RTS and DTR take
             ' effect at the next key-up.

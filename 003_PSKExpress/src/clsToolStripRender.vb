@@ -21,6 +21,8 @@ Public Class clsToolStripRender
 
         e.Graphics.FillRectangle(backgrBrush, e.AffectedBounds)
         e.Graphics.FillRectangle(shadowBrush, lineRect)
+        backgrBrush.Dispose()
+        shadowBrush.Dispose()
 
     End Sub
 
@@ -46,6 +48,8 @@ Public Class clsToolStripRender
             ' covers all of it except the left and top edges.
             e.Graphics.FillRectangle(buttonBorderBrush, rect1)
             e.Graphics.FillRectangle(gradientBrush, rect2)
+            buttonBorderBrush.Dispose()
+            gradientBrush.Dispose()
 
         End If
 
@@ -66,6 +70,8 @@ Public Class clsToolStripRender
 
             e.Graphics.FillRectangle(buttonBorderBrush, rect1)
             e.Graphics.FillRectangle(gradientBrush, rect2)
+            buttonBorderBrush.Dispose()
+            gradientBrush.Dispose()
 
         End If
 

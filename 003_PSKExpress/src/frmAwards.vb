@@ -8,6 +8,7 @@ Public Class frmAwards
 	Public sql As String
 
 	Private Sub frmAwards_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+		cn.Close()
 		WriteWindowLocation(Me)
 	End Sub
 
@@ -192,7 +193,13 @@ Public Class frmAwards
 		Dim strmessage As String = String.Join(vbCrLf, CType(arr.ToArray(GetType(String)), String()))
 		Dim filename = MyDocumentsFolder & "\" & mySettings.Callsign & "DigitalAwardApplication.txt"
 		SaveTextToFile(strmessage, filename, "")
-		' This handler has no print or cancel choice. It emails whenever a network is found.
+		Dim result As DialogResult = MessageBox.Show(msg, "Process Application", MessageBoxButtons.YesNoCancel,
+								MessageBoxIcon.Question, MessageBoxDefaultButton.Button3)
+		If result = DialogResult.Cancel Then Exit Sub
+		If result = DialogResult.No Then
+			PrintApplication(filename)
+			Exit Sub
+		End If
 		If My.Computer.Network.IsAvailable Then
 			If SendMail(mySettings.Email, mySettings.DigitalAwardDirector, "Digital Award Submission",
 						 "  Digital Award Submission " & XmitMenu.Tag.ToString & " Bar -- See the attached File", filename) Then

@@ -14,6 +14,7 @@ Public Class frmCIV
                 strArray = str.Split(New Char() {"="c})
                 Me.DataGridView1.Rows.Add(strArray)
             Loop
+            objReader.Close()
         Else
             ' If the file is missing, only this message appears and the grid stays empty.
             MsgBox("File Does Not Exist")

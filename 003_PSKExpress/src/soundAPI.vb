@@ -154,7 +154,7 @@ Public Class soundAPI
         devicelistinids1.Add(alinename) ' este array debe ser exactamente paralelo al nombre del device
       Next
       fdevicelistIn = temparraylist.ToArray
-      fdevicelistinids = devicelistinids1
+      fdevicelistinids = New List(Of String)(devicelistinids1)
       numDevicesIn = temparraylist.Count
       devicelistinids1.Clear()
 
