@@ -163,7 +163,8 @@ Partial Public Class Form1
             If lenghtResp > 0 Then
 
                 myStream = New StreamReader(AppVersionHttp.GetResponse.GetResponseStream)
-                UpdateVersion = myStream.ReadToEnd.Replace(".", "")
+                Dim served As String = myStream.ReadToEnd
+                UpdateVersion = served.Replace(".", "")
                 myStream.Close()
 
                 If UpdateVersion = "" Then Exit Sub
@@ -171,7 +172,7 @@ Partial Public Class Form1
                 Dim AppVersion As String = Application.ProductVersion.Replace(".", "")
 
                 Dim udform As New UpdateDialog
-                If CInt(UpdateVersion) > CInt(AppVersion) Then
+                If New Version(served.Trim) > New Version(Application.ProductVersion) Then
                     SplashScreen1.Close()
                     Dim Message As String = "A new version of PSK Express is available for download." & ControlChars.CrLf
                     Message = Message & "Would you like to download and install the latest version?"
