@@ -397,13 +397,14 @@ Partial Public Class Form1
                 ' Skips the leading space after the colon and keeps up to 20 characters of the
                 ' date.
                 sdate = Mid(splitdata(2), 2, 20)
-                ' This runs on a thread of its own; the labels are set on the window's thread.
-                Invoke(Sub()
-                           lblFlux.Text = sfi
-                           lblAIndex.Text = ai
-                           lblKindex.Text = ki
-                           lblSolarDate.Text = sdate
-                       End Sub)
+                ' This runs on a thread of its own; the labels are set on the window's thread while
+                ' the window is open.
+                If IsHandleCreated Then Invoke(Sub()
+                                                   lblFlux.Text = sfi
+                                                   lblAIndex.Text = ai
+                                                   lblKindex.Text = ki
+                                                   lblSolarDate.Text = sdate
+                                               End Sub)
             End If
             sFtpResponse.GetResponse.Close()
 
