@@ -180,6 +180,16 @@ Public Class ImportExportTests
         Assert.Contains("<CALL:5>K1ABC", text)
         Assert.Contains("<CALL:7>AK1ABCD", text)
         Assert.DoesNotContain("W2XYZ", text)
+        ' With the filter turned off again, every row is exported.
+        Dim all As String = TempFile(".adi")
+        Run(Sub()
+                Dim lt As logtable = Application.OpenForms.OfType(Of logtable).Single
+                lt.btnFilter.PerformClick()
+                Dim t = Answers("No", all, "OK")
+                lt.ToolStripButton1.PerformClick()
+                t.Stop()
+            End Sub)
+        Assert.Contains("<CALL:5>W2XYZ", IO.File.ReadAllText(all))
         CloseProgram(f)
     End Sub
 End Class

@@ -141,6 +141,8 @@ Public Class LookupTests
                     t.Stop()
                 End Sub)
             Assert.StartsWith(": Update is complete", said(1))
+            ' The push closed the shared connection; the next lookup opens it again.
+            Assert.Equal("John", (New LookupClass With {.LookupType = 1}).LookupCall("K1ABC").firstname)
             Assert.Equal({"G4AAA,3456", "K1ABC,1234", "W2XYZ,2345"}, Query("select callsign, epc from epc order by callsign"))
             Assert.Equal({"DL1XX,702", "K1ABC,701"}, Query("select callsign, p070 from p070 order by callsign"))
             Assert.Equal({"K1ABC,12", "N5TT,7"}, Query("select `call`, vp from tenten order by `call`"))
