@@ -162,6 +162,7 @@ Public Class ImportExportTests
     Public Sub LogbookAdifExportWritesTheFilteredRows()
         SaveStation()
         Dim out As String = TempFile(".adi")
+        Dim all As String = TempFile(".adi")
         Dim f As Form1 = StartProgram()
         Run(Sub()
                 LogContact(f, "K1ABC")
@@ -172,7 +173,10 @@ Public Class ImportExportTests
                 lt.btnFilter.PerformClick()
                 lt.txtFilter.Text = "K1ABC"
                 lt.cboFilter.SelectedItem = "Callsign"
-                Dim t = Answers("No", out, "OK")
+                Dim t = Answers("No", out, "OK", "No", all, "OK")
+                lt.ToolStripButton1.PerformClick()
+                ' With the filter turned off again, every row is exported.
+                lt.btnFilter.PerformClick()
                 lt.ToolStripButton1.PerformClick()
                 t.Stop()
             End Sub)
@@ -180,15 +184,6 @@ Public Class ImportExportTests
         Assert.Contains("<CALL:5>K1ABC", text)
         Assert.Contains("<CALL:7>AK1ABCD", text)
         Assert.DoesNotContain("W2XYZ", text)
-        ' With the filter turned off again, every row is exported.
-        Dim all As String = TempFile(".adi")
-        Run(Sub()
-                Dim lt As logtable = Application.OpenForms.OfType(Of logtable).Single
-                lt.btnFilter.PerformClick()
-                Dim t = Answers("No", all, "OK")
-                lt.ToolStripButton1.PerformClick()
-                t.Stop()
-            End Sub)
         Assert.Contains("<CALL:5>W2XYZ", IO.File.ReadAllText(all))
         CloseProgram(f)
     End Sub
