@@ -44,7 +44,6 @@ Partial Public Class Form1
     Public UseSerialNumber As Boolean = False
 
     Private Sub cbocounty_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbocounty.SelectedIndexChanged
-        Dim County As Object
         Dim County_Lat As Single
         Dim County_Lon As Single
         Dim County_Grid As String
@@ -63,11 +62,10 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        County = cbocounty.SelectedItem
         Dim State_CountyLookup As String = cbostate.SelectedItem.ToString.ToLower
         ' Apostrophes are doubled so county or state names that contain one still match. The state
         ' is lowercased before the lookup.
-        sqlstring = "select * from county where state='" & Replace(State_CountyLookup, "'", "''") & "' and name = '" & Replace(CStr(County), "'", "''") & "'"
+        sqlstring = "select * from county where state='" & Replace(State_CountyLookup, "'", "''") & "' and name = '" & Replace(CStr(cbocounty.SelectedItem), "'", "''") & "'"
         dtgeo = myData.GetDataTable(sqlstring, PKDB, "county")
         If dtgeo.Rows.Count > 0 Then
             County_Lat = dtgeo.Rows(0)("latitude")

@@ -287,11 +287,9 @@ Partial Public Class Form1
         cbocountry.SelectedItem = "United States"
         cbostate.Items.AddRange(USStateList)
 
-        Dim XS As Form = Me
+        ReadWindowLocation(Me)
 
-        ReadWindowLocation(XS)
-
-        If mySettings.WindowsState = 2 Then
+        If mySettings.WindowsState = FormWindowState.Maximized Then
             Me.WindowState = FormWindowState.Maximized
         End If
 

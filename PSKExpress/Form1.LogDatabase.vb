@@ -494,10 +494,9 @@ Partial Public Class Form1
             sFile.AddExtension = True
 
             If sFile.ShowDialog = Windows.Forms.DialogResult.OK Then
-                Dim filename = sFile.FileName
                 ' True lets the copy replace an existing backup. LastPath is only updated after
                 ' the copy has succeeded.
-                File.Copy(mySettings.DataBaseName, filename, True)
+                File.Copy(mySettings.DataBaseName, sFile.FileName, True)
                 mySettings.LastPath = Path.GetDirectoryName(Path.GetFullPath(sFile.FileName)) ' store this as the default direcotry
             End If
         Catch ex As Exception

@@ -25,7 +25,7 @@ Partial Public Class Form1
             If Value = 8 Then
                 ' Backspace is posted as WM_CHAR (&H102) so the text box deletes the last
                 ' character itself; appending Chr(8) would only insert a control character.
-                PostMessage(RxBuffer.Handle.ToInt32, &H102, 8, 0)
+                PostMessage(RxBuffer.Handle.ToInt32, WM_CHAR, 8, 0)
             Else
                 RxBuffer.AppendText(Chr(Value))
             End If
@@ -46,7 +46,7 @@ Partial Public Class Form1
             End If
         Else
             If Value = 8 Then
-                PostMessage(frmChannels(Channel - 1).RXBuffer.Handle.ToInt32, &H102, 8, 0)
+                PostMessage(frmChannels(Channel - 1).RXBuffer.Handle.ToInt32, WM_CHAR, 8, 0)
             Else
                 frmChannels(Channel - 1).RXBuffer.AppendText(Chr(Value))
             End If
@@ -198,8 +198,8 @@ Partial Public Class Form1
             Dim rig As String = RadioList(mySettings.RadioType)
             ' The first comma-separated field of the radio list entry is the rig model number,
             ' which also keys RadioModeList.
-            Dim temp As String() = rig.Split(",")
-            Dim radiotype As Integer = CType(temp(0), Integer)
+            Dim rigFields As String() = rig.Split(",")
+            Dim radiotype As Integer = CType(rigFields(0), Integer)
             myrig.Rig_Model = radiotype
             myrig.Rig_Port = mySettings.RadioPort
             myrig.Rig_SerialSpeed = mySettings.RadioBaud
@@ -226,8 +226,7 @@ Partial Public Class Form1
                 state = False
             Else
                 myrig.Start()
-                Dim modelists As String = RadioModeList(radiotype.ToString)
-                cboRadioModes.Items.AddRange(modelists.Split(","))
+                cboRadioModes.Items.AddRange(RadioModeList(radiotype.ToString).Split(","))
             End If
         Else
             myrig.close()
@@ -315,19 +314,19 @@ Partial Public Class Form1
     Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click, Button11.Click, Button10.Click, Button9.Click, Button8.Click, Button7.Click, Button6.Click, Button5.Click, Button4.Click, Button3.Click, Button2.Click, Button1.Click
         Dim btn As Button = CType(sender, Button)
 
-        Dim Free As Double
+        Dim freqMHz As Double
         Select Case mm.strMode(0).ToLower
             Case "bpsk"
                 ' btn.Tag indexes the preset arrays, and the current main-channel mode picks the
                 ' PSK, RTTY or MFSK list.
-                Free = CType(mySettings.AnchorFreqPSK(btn.Tag), Double)
+                freqMHz = CType(mySettings.AnchorFreqPSK(btn.Tag), Double)
             Case "fsk", "rtty-u", "rtty-l", "fsk-w"
-                Free = CType(mySettings.AnchorFreqRTTY(btn.Tag), Double)
+                freqMHz = CType(mySettings.AnchorFreqRTTY(btn.Tag), Double)
             Case Else
-                Free = CType(mySettings.AnchorFreqMFSK(btn.Tag), Double)
+                freqMHz = CType(mySettings.AnchorFreqMFSK(btn.Tag), Double)
         End Select
         ' Presets are in MHz and the rig takes Hz, for example 14.070 becomes 14070000.
-        myrig.Rig_Frequency = Free * 1000000
+        myrig.Rig_Frequency = freqMHz * 1000000
     End Sub
 
 
@@ -367,12 +366,11 @@ Partial Public Class Form1
             ' Parsing below takes fields by position, so it depends on the exact layout of this
             ' file.
             Dim sRequestURI As New Uri("http://www.swpc.noaa.gov/ftpdir/latest/wwv.txt")
-            Dim sftpRequest = Net.WebRequest.Create(sRequestURI)
-            Dim sFtpResponse As Net.HttpWebRequest = sftpRequest
+            Dim solarRequest As Net.HttpWebRequest = Net.WebRequest.Create(sRequestURI)
             ' Timeout is in milliseconds, so this is 30 seconds.
-            sFtpResponse.Timeout = 30000
-            If sFtpResponse.GetResponse.ContentLength > 0 Then
-                reader = New IO.StreamReader(sFtpResponse.GetResponse.GetResponseStream)
+            solarRequest.Timeout = 30000
+            If solarRequest.GetResponse.ContentLength > 0 Then
+                reader = New IO.StreamReader(solarRequest.GetResponse.GetResponseStream)
                 data = reader.ReadToEnd()
                 reader.Close()
                 ' The text is split on periods, and the sentence fields are then picked by their
@@ -406,7 +404,7 @@ Partial Public Class Form1
                                                    lblSolarDate.Text = sdate
                                                End Sub)
             End If
-            sFtpResponse.GetResponse.Close()
+            solarRequest.GetResponse.Close()
 
         Catch ex As Exception
             Dim EH As New ExceptionHandler
@@ -453,9 +451,8 @@ Partial Public Class Form1
         cbocounty.Text = ""
         Dim county As String() = ReadCounty(cbostate.SelectedItem)
         cbocounty.Items.AddRange(county)
-        Dim state As Object = cbostate.SelectedItem
         ' Single quotes are doubled so the state name is a valid SQL string literal.
-        Dim sql As String = "select * from state where id='" & Replace(CStr(state), "'", "''") & "'"
+        Dim sql As String = "select * from state where id='" & Replace(CStr(cbostate.SelectedItem), "'", "''") & "'"
         Dim dt As DataTable = myData.GetDataTable(sql, PKDB, "state")
         If dt.Rows.Count > 0 Then
             Dim latitude As Single = dt.Rows(0)("latitude")
@@ -620,10 +617,10 @@ Partial Public Class Form1
         SelectedFreq = e.wFreq
         ' Maps Hz to pixels from 0 Hz, for example 1500 Hz on a 600-pixel view spanning 3000 Hz
         ' gives pixel 300, and 305 after the 5-pixel offset.
-        Dim XFactor As Double = e.wFreq * (mmv.Width / mmv.wWidthFreq)
+        Dim freqPixel As Double = e.wFreq * (mmv.Width / mmv.wWidthFreq)
         Dim x As Integer
         Dim y As Integer = 30
-        x = CInt(XFactor) + 5
+        x = CInt(freqPixel) + 5
         ContextMenuStrip1.Show(mmv, x, y)
     End Sub
 

@@ -492,22 +492,22 @@ Partial Public Class Form1
     End Sub
 
     Private Sub btnInputGain_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInputGain.Click
-        Dim micname As Integer = CInt(MyMixer.DeviceNameIn)
+        Dim inputDeviceIndex As Integer = CInt(MyMixer.DeviceNameIn)
 
         If isVista Then
             System.Diagnostics.Process.Start("Control.exe", "mmsys.cpl,,1")
         Else
-            System.Diagnostics.Process.Start("sndvol32.exe", " -d" & micname & " -r -s")
+            System.Diagnostics.Process.Start("sndvol32.exe", " -d" & inputDeviceIndex & " -r -s")
         End If
     End Sub
 
     Private Sub btnOutputGain_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOutputGain.Click
-        Dim speakername As Integer = CInt(MyMixer.DeviceNameOut)
+        Dim outputDeviceIndex As Integer = CInt(MyMixer.DeviceNameOut)
 
         If isVista Then
             System.Diagnostics.Process.Start("Control.exe", "mmsys.cpl,,0")
         Else
-            System.Diagnostics.Process.Start("sndvol32.exe", " -d" & speakername & " -p -s")
+            System.Diagnostics.Process.Start("sndvol32.exe", " -d" & outputDeviceIndex & " -p -s")
         End If
     End Sub
 
@@ -542,19 +542,19 @@ Partial Public Class Form1
     Private Sub PushServers()
         Dim dumpCmd As String = "mysqldump -al -h localhost -uroot -pYOUR_DB_PASSWORD --add-drop-table fccuser epc | mysql -h linux_box -uroot -pYOUR_DB_PASSWORD fccuser"
 
-        Dim k1(EPC.Count - 1) As String
-        Dim k2(p070.Count - 1) As String
-        Dim k3(tenten.Count - 1) As String
-        Dim k4(vp.Count - 1) As String
+        Dim epcKeys(EPC.Count - 1) As String
+        Dim p070Keys(p070.Count - 1) As String
+        Dim tentenKeys(tenten.Count - 1) As String
+        Dim vpKeys(vp.Count - 1) As String
 
-        EPC.Keys.CopyTo(k1, 0)
-        p070.Keys.CopyTo(k2, 0)
-        tenten.Keys.CopyTo(k3, 0)
-        vp.Keys.CopyTo(k4, 0)
+        EPC.Keys.CopyTo(epcKeys, 0)
+        p070.Keys.CopyTo(p070Keys, 0)
+        tenten.Keys.CopyTo(tentenKeys, 0)
+        vp.Keys.CopyTo(vpKeys, 0)
 
         mysql.openmysql()
 
-        Dim data, c1 As String
+        Dim data, vpValue As String
         Dim cmd As String
         Dim i As Integer
 
@@ -563,7 +563,7 @@ Partial Public Class Form1
         mysql.ExecuteNonMysqlQuery(cmd)
 
         For i = 0 To EPC.Count - 1
-            data = Replace(k1(i), "'", "''") & "','" & Replace(CStr(EPC.Item(k1(i))), "'", "''")
+            data = Replace(epcKeys(i), "'", "''") & "','" & Replace(EPC.Item(epcKeys(i)), "'", "''")
             cmd = "insert into epc (`callsign`,`epc`) values('" & data & "')"
             mysql.ExecuteNonMysqlQuery(cmd)
         Next
@@ -573,7 +573,7 @@ Partial Public Class Form1
         mysql.ExecuteNonMysqlQuery(cmd)
 
         For i = 0 To p070.Count - 1
-            data = Replace(k2(i), "'", "''") & "','" & Replace(CStr(p070.Item(k2(i))), "'", "''")
+            data = Replace(p070Keys(i), "'", "''") & "','" & Replace(p070.Item(p070Keys(i)), "'", "''")
             cmd = "insert into p070 (`callsign`,`p070`) values('" & data & "')"
             mysql.ExecuteNonMysqlQuery(cmd)
         Next
@@ -583,17 +583,17 @@ Partial Public Class Form1
         mysql.ExecuteNonMysqlQuery(cmd)
 
         For i = 0 To tenten.Count - 1
-            If Not IsNumeric(k3(i)) Then
-                data = Replace(k3(i), "'", "''") & "','" & Replace(CStr(tenten.Item(k3(i))), "'", "''")
+            If Not IsNumeric(tentenKeys(i)) Then
+                data = Replace(tentenKeys(i), "'", "''") & "','" & Replace(tenten.Item(tentenKeys(i)), "'", "''")
                 cmd = "insert into tenten (`call`,`tenx`) values('" & data & "')"
                 mysql.ExecuteNonMysqlQuery(cmd)
             End If
         Next
 
         For i = 0 To vp.Count - 1
-            data = k4(i)
-            c1 = CStr(vp.Item(k4(i)))
-            cmd = "update tenten set `vp`=" & c1 & " where `tenx`=" & data
+            data = vpKeys(i)
+            vpValue = vp.Item(vpKeys(i))
+            cmd = "update tenten set `vp`=" & vpValue & " where `tenx`=" & data
             mysql.ExecuteNonMysqlQuery(cmd)
         Next
 
@@ -726,11 +726,9 @@ Partial Public Class Form1
     Private Sub cbocountry_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbocountry.SelectedIndexChanged
         If edgrid.Text <> "" Then Exit Sub
         Dim sql As String
-        Dim obj As Object
         Dim az As String
 
-        obj = cbocountry.SelectedItem
-        sql = "select * from country where name='" & Replace(CStr(obj), "'", "''") & "'"
+        sql = "select * from country where name='" & Replace(CStr(cbocountry.SelectedItem), "'", "''") & "'"
         Dim dt As DataTable = myData.GetDataTable(sql, PKDB, "country")
 
         If dt.Rows.Count > 0 Then
