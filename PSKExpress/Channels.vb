@@ -35,9 +35,7 @@ Public Class Channels
     Private Sub RXBuffer_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles RXBuffer.DoubleClick
         ' The clipboard is cleared first, so a blank or whitespace-only selection leaves it empty.
         Clipboard.Clear()
-        Dim strT As String
-        strT = Trim(RXBuffer.SelectedText)
-        If strT <> "" Then
+        If Trim(RXBuffer.SelectedText) <> "" Then
             Clipboard.SetText(RXBuffer.SelectedText)
         End If
     End Sub

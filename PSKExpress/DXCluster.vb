@@ -41,9 +41,9 @@ Public Class DXCluster
         ListView1.Columns.Add("Comments", 260, HorizontalAlignment.Left)
         ListView1.Columns.Add("Spotter", 80, HorizontalAlignment.Left)
 
-        Dim port, Host As String
-        Dim p As Integer
-        Dim result As Integer
+        Dim hostName, Host As String
+        Dim portNumber As Integer
+        Dim i As Integer
         ReadWindowLocation(Me)
 
         ' The second comma-separated field is the host; "localhost" selects the serial TNC.
@@ -54,18 +54,18 @@ Public Class DXCluster
             isTNC = True
             opentnc()
         Else
-            ' "host:port" splits into port (the host part) and p; without a colon p defaults to
+            ' "host:port" splits into hostName and portNumber; without a colon portNumber defaults to
             ' 23.
             If Host.Contains(":") Then
-                port = Host.Split(":")(0)
-                p = Val(Host.Split(":")(1))
+                hostName = Host.Split(":")(0)
+                portNumber = Val(Host.Split(":")(1))
             Else
-                port = Host
-                p = 23
+                hostName = Host
+                portNumber = 23
             End If
 
             isTNC = False
-            Cluster.Connect(port, p)
+            Cluster.Connect(hostName, portNumber)
         End If
 
         Macro(0) = btnMacro1
@@ -79,9 +79,9 @@ Public Class DXCluster
         Macro(8) = btnMacro9
         Macro(9) = btnMacro10
 
-        For result = 0 To 9
+        For i = 0 To 9
             'find all the buttons associated with macros and label them with the macro text. Buttons start at btnMacro1
-            Macro(result).Text = ClusterMacros(result).Split("|")(0)
+            Macro(i).Text = ClusterMacros(i).Split("|")(0)
         Next
 
         Timer1.Enabled = True
@@ -89,7 +89,7 @@ Public Class DXCluster
 
     End Sub
 
-    Private Sub cluster_Receive(ByVal receiveData As String, ByVal ibytes As Integer, ByVal snow As String) Handles Cluster.onDataArrival
+    Private Sub cluster_Receive(ByVal receiveData As String, ByVal bytes As Integer, ByVal time As String) Handles Cluster.onDataArrival
         rxBuffer.AppendText(receiveData)
 
         ' Prompts are matched per received chunk, so a prompt split across two chunks is not
@@ -172,20 +172,20 @@ Public Class DXCluster
 
 
     ''' <summary>
-    ''' lv must hold at least six entries; an empty first entry adds nothing. dir 0 appends, any
+    ''' spot must hold at least six entries; an empty first entry adds nothing. dir 0 appends, any
     ''' other value inserts at the top.
     ''' </summary>
-    Private Sub FillListView(ByVal lv() As String, ByVal dir As Integer)
-        If lv(0) = Nothing Then Exit Sub
-        Select Case lv(0)
+    Private Sub FillListView(ByVal spot() As String, ByVal dir As Integer)
+        If spot(0) = Nothing Then Exit Sub
+        Select Case spot(0)
         End Select
         Dim lvitem = New ListViewItem
-        lvitem.Text = lv(0)
-        lvitem.SubItems.Add(lv(1))
-        lvitem.SubItems.Add(lv(2))
-        lvitem.SubItems.Add(lv(3))
-        lvitem.SubItems.Add(lv(4))
-        lvitem.SubItems.Add(lv(5))
+        lvitem.Text = spot(0)
+        lvitem.SubItems.Add(spot(1))
+        lvitem.SubItems.Add(spot(2))
+        lvitem.SubItems.Add(spot(3))
+        lvitem.SubItems.Add(spot(4))
+        lvitem.SubItems.Add(spot(5))
         If dir = 0 Then
             ListView1.Items.Add(lvitem)
         Else
@@ -198,7 +198,7 @@ Public Class DXCluster
     ''' line per tick. The last entry is the line still being received and waits for its end.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        Dim temp(5) As String
+        Dim spot(5) As String
         If ShowDXBuffer.Length > 1 Then
             Dim tempLine As String = ShowDXBuffer(0).Trim(Chr(13)).Trim(Chr(10)).Trim(Chr(13))
 
@@ -206,25 +206,25 @@ Public Class DXCluster
             ' removed.
             If tempLine.Contains("DX de") And tempLine.Trim(" ").Length > 0 And tempLine.Length >= 75 And Not tempLine.Contains("->") Then
                 ' These lines carry a time but no date, so today's UTC date is used.
-                temp(2) = Date.UtcNow.ToString("dd-MMM-yyyy")
-                temp(3) = tempLine.Substring(70, 5).Trim(" ")
-                temp(5) = tempLine.Substring(6, 10).Replace(":", "").Trim(" ")
-                temp(1) = tempLine.Substring(17, 8).Trim(" ")
-                temp(0) = tempLine.Substring(26, 13).Trim(" ")
-                temp(4) = tempLine.Substring(40, 24).Trim(" ")
+                spot(2) = Date.UtcNow.ToString("dd-MMM-yyyy")
+                spot(3) = tempLine.Substring(70, 5).Trim(" ")
+                spot(5) = tempLine.Substring(6, 10).Replace(":", "").Trim(" ")
+                spot(1) = tempLine.Substring(17, 8).Trim(" ")
+                spot(0) = tempLine.Substring(26, 13).Trim(" ")
+                spot(4) = tempLine.Substring(40, 24).Trim(" ")
 
                 ' Live spots go to the top of the list; listing lines below go to the bottom.
-                FillListView(temp, 1)
+                FillListView(spot, 1)
 
             ElseIf tempLine.Contains("<") And tempLine.Contains(">") And tempLine.Trim(" ").Length > 0 And tempLine.Length >= 65 And Not tempLine.Contains("->") Then
-                temp(0) = tempLine.Substring(10, 11).Trim(" ")
-                temp(1) = tempLine.Substring(0, 9).Trim(" ")
-                temp(2) = tempLine.Substring(22, 11).Trim(" ")
-                temp(3) = tempLine.Substring(34, 5).Trim(" ")
-                temp(4) = tempLine.Substring(41, 24).Trim(" ")
-                temp(5) = tempLine.Substring(tempLine.IndexOf("<") + 1).Trim(">").Trim(" ")
+                spot(0) = tempLine.Substring(10, 11).Trim(" ")
+                spot(1) = tempLine.Substring(0, 9).Trim(" ")
+                spot(2) = tempLine.Substring(22, 11).Trim(" ")
+                spot(3) = tempLine.Substring(34, 5).Trim(" ")
+                spot(4) = tempLine.Substring(41, 24).Trim(" ")
+                spot(5) = tempLine.Substring(tempLine.IndexOf("<") + 1).Trim(">").Trim(" ")
 
-                FillListView(temp, 0)
+                FillListView(spot, 0)
 
             End If
             Dim bufferList As New ArrayList

@@ -36,8 +36,7 @@ Public Class FloatLog
         cboCounty.Text = ""
         ' The county list is read from a per-state text file, one county per line.
         fn = CommonFolder + "county/" + cboState.SelectedItem + ".txt"
-        Dim nlines As String() = File.ReadAllLines(fn)
-        cboCounty.Items.AddRange(nlines)
+        cboCounty.Items.AddRange(File.ReadAllLines(fn))
     End Sub
 
     Private Sub rbUS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbUS.Click
@@ -64,16 +63,16 @@ Public Class FloatLog
 
     Private Sub FloatLog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ChangeColors()
-        Dim custitem As Object
-        Dim citem As Object
+        Dim stateItem As Object
+        Dim countryItem As Object
 
         cboState.Items.Clear()
         ' Copies the main form's lists so both forms offer the same states and countries.
-        For Each custitem In Form1.cbostate.Items
-            cboState.Items.Add(custitem)
+        For Each stateItem In Form1.cbostate.Items
+            cboState.Items.Add(stateItem)
         Next
-        For Each citem In Form1.cbocountry.Items
-            cboCountry.Items.Add(citem)
+        For Each countryItem In Form1.cbocountry.Items
+            cboCountry.Items.Add(countryItem)
         Next
         Form1.rbFloat.Enabled = True
         Call ReadWindowLocation(Me)
@@ -160,7 +159,7 @@ Public Class FloatLog
             Exit Sub
         End If
         Dim grid, Dist, az, pcall As String
-        Dim Pfixes As String
+        Dim countryPrefix As String
         Dim ctry As String
 
         edname.Text = res.firstname
@@ -193,8 +192,8 @@ Public Class FloatLog
         ' once ln reaches 0.
         While ln > 0
             If pfx.Contains(pcall) Then
-                Pfixes = pfx.Item(pcall)
-                ctry = LocateCountry(Pfixes)
+                countryPrefix = pfx.Item(pcall)
+                ctry = LocateCountry(countryPrefix)
                 ' A result of "NOTHING" leaves the country as it was.
                 If ctry <> "NOTHING" Then
                     If ctry = "United States" Then
@@ -230,15 +229,15 @@ Public Class FloatLog
 
     Public Sub RealTimeEQSL()
         Dim adiflist As New ArrayList
-        Dim str As String = "", estr As String
+        Dim str As String = "", adifText As String
         Dim wc As WebClient
         Dim rs As Stream
-        Dim x As StreamReader
-        Dim st As String
+        Dim reader As StreamReader
+        Dim reply As String
         Dim dt As DataTable
         Dim lastrow As DataRow
         Dim sql As String
-        Dim adif As String
+        Dim url As String
 
         Dim adiflogentry As New ArrayList
 
@@ -260,32 +259,32 @@ Public Class FloatLog
             adiflist.Add(DoRowToADIF(lastrow))
         Next
 
-        estr = ""
+        adifText = ""
         For Each str In adiflist
-            estr += str
+            adifText += str
         Next
 
-        adif = FlushADIFSymbols(estr)
+        url = FlushADIFSymbols(adifText)
 
         wc = New WebClient
         wc.Headers.Add("user-agent", "Mozilla/4.0 (compatible; MSIE 6.0; Windows NT 5.2; .NET CLR 1.0.3705;)")
         ' The whole ADIF string, after FlushADIFSymbols, is used as the request address. An
         ' exception left on this thread would end the program, so no service is shown as well.
         Try
-            rs = wc.OpenRead(adif)
+            rs = wc.OpenRead(url)
         Catch ex As WebException
             MessageBox.Show("An error has occured sending data to the EQSL server" + vbCrLf + ex.Message, "EQSL Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
-        x = New StreamReader(rs)
-        st = x.ReadToEnd
+        reader = New StreamReader(rs)
+        reply = reader.ReadToEnd
         ' Closing the reply frees its connection; only two to one host are open at a time.
-        x.Close()
+        reader.Close()
         ' Success is judged only by this text in the reply. Anything else is shown to the user.
-        If Not st.Contains("1 records added") Then
+        If Not reply.Contains("1 records added") Then
             str = "An error has occured sending data to the EQSL server" + vbCrLf
             str = str + "The server returned the follow message" + vbCrLf
-            str = str + st
+            str = str + reply
             MessageBox.Show(str, "EQSL Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
     End Sub

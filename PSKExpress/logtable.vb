@@ -52,7 +52,6 @@ Public Class logtable
 
     Private Sub ExportCSV()
         'export current data grid in CSV format
-        Dim fileName As String
         Dim sfd As New SaveFileDialog
         With sfd
             .InitialDirectory = mySettings.LastPath
@@ -60,8 +59,7 @@ Public Class logtable
             .DefaultExt = "csv"
             .Title = "Save to CSV file"
             If .ShowDialog() = DialogResult.OK Then
-                fileName = .FileName
-                ExportDGVToCSV(fileName, dgv, True, ",")
+                ExportDGVToCSV(.FileName, dgv, True, ",")
                 mySettings.LastPath = IO.Path.GetDirectoryName(IO.Path.GetFullPath(.FileName))
             End If
 
@@ -121,16 +119,16 @@ Public Class logtable
     Private Sub SendToEQSLToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SendToEQSLToolStripMenuItem.Click
         Dim adif As New ArrayList
         Dim send As Boolean = False
-        Dim carg As String
+        Dim msg As String
         ' SelectedRow comes from the last right-click, so the context menu acts on the row under
         ' the mouse. A contact logged by the program holds an empty EQSLSentDate, one imported may
         ' hold none.
         If IsDBNull(dgv.Rows(SelectedRow).Cells("EQSLSentDate").Value) OrElse dgv.Rows(SelectedRow).Cells("EQSLSentDate").Value = "" Then
             send = True
         Else
-            carg = "The EQSLSentDate field contains the following data > " + dgv.Rows(SelectedRow).Cells("EQSLSentDate").Value
-            carg &= " <" & vbCrLf & "If this is a date, are you sure you want to send an EQSL to this call?"
-            If MessageBox.Show(carg, "EQSL Update", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+            msg = "The EQSLSentDate field contains the following data > " + dgv.Rows(SelectedRow).Cells("EQSLSentDate").Value
+            msg &= " <" & vbCrLf & "If this is a date, are you sure you want to send an EQSL to this call?"
+            If MessageBox.Show(msg, "EQSL Update", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                 send = True
             Else
                 send = False
