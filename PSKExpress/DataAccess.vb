@@ -51,14 +51,14 @@ Public Class DataAccess
     ''' possibly none. The table is named after logname.
     ''' </summary>
     Public Function GetDataTable(ByVal sql As String, ByVal database As String, ByVal logname As String) As DataTable
-        Dim ds As New DataTable()
+        Dim dt As New DataTable()
         Try
             Using cnn As New SQLite.SQLiteConnection("Data Source=" & database), mycommand As New SQLite.SQLiteCommand(cnn)
                 cnn.Open()
                 mycommand.CommandText = sql
                 Dim reader As SQLiteDataReader = mycommand.ExecuteReader()
-                ds.Load(reader)
-                ds.TableName = logname
+                dt.Load(reader)
+                dt.TableName = logname
                 reader.Close()
                 cnn.Close()
             End Using
@@ -68,7 +68,7 @@ Public Class DataAccess
             msg.TextBox1.Text = ex.StackTrace
             msg.ShowDialog()
         End Try
-        Return ds
+        Return dt
     End Function
 
     ''' <summary>
@@ -82,8 +82,7 @@ Public Class DataAccess
         Dim mycommand As New SQLite.SQLiteCommand(cnn)
         mycommand.CommandText = sql
         Try
-            Dim result As Integer = mycommand.ExecuteNonQuery()
-            Return (result)
+            Return mycommand.ExecuteNonQuery()
         Catch ex As Exception
             Dim msg As New ExceptionHandler
             msg.msg2.Text = ex.Message
@@ -179,7 +178,7 @@ Public Class DataAccess
         Try
             ' ExecuteNonQuery reports SQL errors itself, so this Catch only sees errors raised
             ' outside its Try, such as a failed open.
-            Dim i As Integer = ExecuteNonQuery(sql, database)
+            ExecuteNonQuery(sql, database)
         Catch ex As Exception
             Dim msg As New ExceptionHandler
             msg.msg2.Text = ex.Message
@@ -235,8 +234,7 @@ Public Class DataAccess
 
     End Sub
     Public Sub ClearTable(ByVal LogName As String, ByVal database As String)
-        Dim buttons As MessageBoxButtons = MessageBoxButtons.YesNo
-        If MessageBox.Show("This action will delete all records in the table.  Are you sure?", "Delete Records", buttons, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then
+        If MessageBox.Show("This action will delete all records in the table.  Are you sure?", "Delete Records", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then
             ' With no WHERE clause, every row goes, but the table and its indexes stay.
             Dim sql As String = "delete from " & LogName
             ExecuteNonQuery(sql, database)
@@ -255,7 +253,7 @@ Public Class DataAccess
         Dim mycommand As New SQLite.SQLiteCommand(cnn)
         mycommand.CommandText = sql
         Try
-            Dim result As Integer = mycommand.ExecuteNonQuery()
+            mycommand.ExecuteNonQuery()
             Return (True)
         Catch ex As Exception
             Dim msg As New ExceptionHandler

@@ -197,7 +197,7 @@ Public Class MaidenheadLocator
         ' Identical points return 0 before any trigonometry is done.
         If A.CompareTo(B) = 0 Then Return 0
 
-        Dim coslambda, phi, long1, lat1, long2, lat2, d As Double
+        Dim coslambda, phi, long1, lat1, long2, lat2 As Double
 
         lat1 = DegToRad(A.Lat)
         long1 = DegToRad(A.Long)
@@ -213,9 +213,7 @@ Public Class MaidenheadLocator
         If coslambda < 0 Then
             phi = (Math.PI - phi)
         End If
-        d = 6367 * phi
-
-        Return d
+        Return 6367 * phi
     End Function
 
     ''' <summary>

@@ -104,11 +104,11 @@ Public Class soundAPI
     Dim p As Integer
 
     Dim acard As String
-    Dim alineid As String
-    Dim alinename As String
-    Dim devicelistinids1 As New List(Of String)
-    Dim temparraylist As New List(Of String)
-    Dim temparraylist1 As New List(Of String)
+    Dim endpointName As String
+    Dim endpointId As String
+    Dim deviceIds As New List(Of String)
+    Dim deviceNamesIn As New List(Of String)
+    Dim deviceNamesOut As New List(Of String)
     If isVista = False Then
 
       numDevicesOut = mixerout.Devices.Count
@@ -116,58 +116,58 @@ Public Class soundAPI
 
       numDevicesIn = Mixerin.Devices.Count
 
-      temparraylist.Clear()
+      deviceNamesIn.Clear()
       Dim devicemix As MixerDetail
       For Each devicemix In Mixerin.Devices
-        temparraylist.Add(devicemix.MixerName.Trim(" "c))
+        deviceNamesIn.Add(devicemix.MixerName.Trim(" "c))
       Next
 
-      fdevicelistIn = temparraylist.ToArray()
+      fdevicelistIn = deviceNamesIn.ToArray()
 
 
-      temparraylist1.Clear()
+      deviceNamesOut.Clear()
 
       For Each devicemix In mixerout.Devices
-        temparraylist1.Add(devicemix.MixerName.Trim(" "c))
+        deviceNamesOut.Add(devicemix.MixerName.Trim(" "c))
       Next
-      fdevicelistOut = temparraylist1.ToArray()
+      fdevicelistOut = deviceNamesOut.ToArray()
     Else    ' WinVista device list retrieval
 
       ' The default name is built as adapter name, a space, then endpoint name, the same format as
       ' the list entries below, so IndexOf can find it.
       acard = Vistamixerin.GetDefaultAudioEndpoint(EDataFlow.eCapture, ERole.eMultimedia).AudioAdapterFriendlyName
-      alineid = Vistamixerin.GetDefaultAudioEndpoint(EDataFlow.eCapture, ERole.eMultimedia).FriendlyName
-      DefaultDeviceIn = acard & " " & alineid
+      endpointName = Vistamixerin.GetDefaultAudioEndpoint(EDataFlow.eCapture, ERole.eMultimedia).FriendlyName
+      DefaultDeviceIn = acard & " " & endpointName
 
       acard = Vistamixerout.GetDefaultAudioEndpoint(EDataFlow.eRender, ERole.eMultimedia).AudioAdapterFriendlyName
-      alineid = Vistamixerout.GetDefaultAudioEndpoint(EDataFlow.eRender, ERole.eMultimedia).FriendlyName
+      endpointName = Vistamixerout.GetDefaultAudioEndpoint(EDataFlow.eRender, ERole.eMultimedia).FriendlyName
 
-      DefaultDeviceOut = acard & " " & alineid
+      DefaultDeviceOut = acard & " " & endpointName
 
 
       For p = 0 To Vistamixerin.EnumerateAudioEndPoints(EDataFlow.eCapture, EDeviceState.DEVICE_STATE_ACTIVE).Count - 1
         acard = Vistamixerin.EnumerateAudioEndPoints(EDataFlow.eCapture, EDeviceState.DEVICE_STATE_ACTIVE).Item(p).AudioAdapterFriendlyName
-        alineid = Vistamixerin.EnumerateAudioEndPoints(EDataFlow.eCapture, EDeviceState.DEVICE_STATE_ACTIVE).Item(p).FriendlyName
-        alinename = Vistamixerin.EnumerateAudioEndPoints(EDataFlow.eCapture, EDeviceState.DEVICE_STATE_ACTIVE).Item(p).ID
-        temparraylist.Add(acard & " " & alineid)
+        endpointName = Vistamixerin.EnumerateAudioEndPoints(EDataFlow.eCapture, EDeviceState.DEVICE_STATE_ACTIVE).Item(p).FriendlyName
+        endpointId = Vistamixerin.EnumerateAudioEndPoints(EDataFlow.eCapture, EDeviceState.DEVICE_STATE_ACTIVE).Item(p).ID
+        deviceNamesIn.Add(acard & " " & endpointName)
         ' Index p here matches index p in fdevicelistIn, not the reordered public list.
-        devicelistinids1.Add(alinename) ' este array debe ser exactamente paralelo al nombre del device
+        deviceIds.Add(endpointId) ' este array debe ser exactamente paralelo al nombre del device
       Next
-      fdevicelistIn = temparraylist.ToArray
-      fdevicelistinids = New List(Of String)(devicelistinids1)
-      numDevicesIn = temparraylist.Count
-      devicelistinids1.Clear()
+      fdevicelistIn = deviceNamesIn.ToArray
+      fdevicelistinids = New List(Of String)(deviceIds)
+      numDevicesIn = deviceNamesIn.Count
+      deviceIds.Clear()
 
       For p = 0 To Vistamixerout.EnumerateAudioEndPoints(EDataFlow.eRender, EDeviceState.DEVICE_STATE_ACTIVE).Count - 1
         acard = Vistamixerout.EnumerateAudioEndPoints(EDataFlow.eRender, EDeviceState.DEVICE_STATE_ACTIVE).Item(p).AudioAdapterFriendlyName
-        alineid = Vistamixerout.EnumerateAudioEndPoints(EDataFlow.eRender, EDeviceState.DEVICE_STATE_ACTIVE).Item(p).FriendlyName
-        alinename = Vistamixerout.EnumerateAudioEndPoints(EDataFlow.eRender, EDeviceState.DEVICE_STATE_ACTIVE).Item(p).ID
-        temparraylist1.Add(acard & " " & alineid)
-        devicelistinids1.Add(alinename) ' este array debe ser exactamente paralelo al nombre del device
+        endpointName = Vistamixerout.EnumerateAudioEndPoints(EDataFlow.eRender, EDeviceState.DEVICE_STATE_ACTIVE).Item(p).FriendlyName
+        endpointId = Vistamixerout.EnumerateAudioEndPoints(EDataFlow.eRender, EDeviceState.DEVICE_STATE_ACTIVE).Item(p).ID
+        deviceNamesOut.Add(acard & " " & endpointName)
+        deviceIds.Add(endpointId) ' este array debe ser exactamente paralelo al nombre del device
       Next
-      fdevicelistOut = temparraylist1.ToArray
-      fdevicelistoutids = devicelistinids1
-      numDevicesOut = temparraylist1.Count
+      fdevicelistOut = deviceNamesOut.ToArray
+      fdevicelistoutids = deviceIds
+      numDevicesOut = deviceNamesOut.Count
 
     End If
 
