@@ -59,7 +59,7 @@ namespace MMVARILib {
             // ID, surfaces as an exception. m_ConnectionPoint then stays null and no list is
             // created, so the next add tries the lookup again.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out pCP);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(pCP));
+            this.m_ConnectionPoint = pCP;
             // Created after a successful lookup, so a failed lookup leaves neither field set.
             this.m_aEventSinkHelpers = new ArrayList();
         }
@@ -966,8 +966,8 @@ namespace MMVARILib {
         }
         
         /// <summary>
-        /// Runs the finalization cleanup now, then stops the collector from running it again for
-        /// this object.
+        /// Runs the finalization cleanup now. Finalize here is a plain method, not a finalizer that
+        /// the collector runs.
         /// </summary>
         public void Dispose() {
             this.Finalize();

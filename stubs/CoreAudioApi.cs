@@ -96,10 +96,10 @@ namespace CoreAudioApi
                 Match pcm = Regex.Match(line, @"^(\d+)-(\d+): [^:]*: ([^:]*)");
                 if (!pcm.Success || !line.Contains(dataFlow == EDataFlow.eCapture ? ": capture" : ": playback"))
                     continue;
-                int number = int.Parse(pcm.Groups[1].Value);
+                int cardNumber = int.Parse(pcm.Groups[1].Value);
                 string cardName;
-                cards.TryGetValue(number, out cardName);
-                devices.Add(new MMDevice { AudioAdapterFriendlyName = cardName, FriendlyName = pcm.Groups[3].Value.Trim(), ID = "hw:" + number + "," + int.Parse(pcm.Groups[2].Value) });
+                cards.TryGetValue(cardNumber, out cardName);
+                devices.Add(new MMDevice { AudioAdapterFriendlyName = cardName, FriendlyName = pcm.Groups[3].Value.Trim(), ID = "hw:" + cardNumber + "," + int.Parse(pcm.Groups[2].Value) });
             }
             return devices;
         }

@@ -56,21 +56,21 @@ namespace MMVARI
         private void Mouse(MouseEventArgs e, int kind)
         {
             Size size = window.ClientSize;
-            short at = (short)(Upright ? 100 * (size.Height - e.Y) / Math.Max(1, size.Height) : 100 * e.X / Math.Max(1, size.Width));
+            short mouseLevel = (short)(Upright ? 100 * (size.Height - e.Y) / Math.Max(1, size.Height) : 100 * e.X / Math.Max(1, size.Width));
             foreach (_DXMMVLvlEvents sink in Of<_DXMMVLvlEvents>())
             {
                 if (e.Button == MouseButtons.Left && kind == 0)
-                    sink.OnLMouseDown(at);
+                    sink.OnLMouseDown(mouseLevel);
                 else if (e.Button == MouseButtons.Left && kind == 1)
-                    sink.OnLMouseUp(at);
+                    sink.OnLMouseUp(mouseLevel);
                 else if (e.Button == MouseButtons.Left)
-                    sink.OnLMouseMove(at);
+                    sink.OnLMouseMove(mouseLevel);
                 else if (e.Button == MouseButtons.Right && kind == 0)
-                    sink.OnRMouseDown(at);
+                    sink.OnRMouseDown(mouseLevel);
                 else if (e.Button == MouseButtons.Right && kind == 1)
-                    sink.OnRMouseUp(at);
+                    sink.OnRMouseUp(mouseLevel);
                 else if (e.Button == MouseButtons.Right)
-                    sink.OnRMouseMove(at);
+                    sink.OnRMouseMove(mouseLevel);
             }
         }
     }

@@ -75,8 +75,7 @@ namespace EqslService
                 int eor = rest.IndexOf("<EOR>", StringComparison.OrdinalIgnoreCase);
                 string rec = eor < 0 ? rest : rest.Substring(0, eor + 5);
                 rest = eor < 0 ? "" : rest.Substring(eor + 5);
-                Dictionary<string, string> f = Fields(rec);
-                if (!f.ContainsKey("CALL")) return "Error: a record has no CALL field";
+                if (!Fields(rec).ContainsKey("CALL")) return "Error: a record has no CALL field";
                 records.Add(rec.Trim().Replace("\r", "").Replace("\n", " "));
             }
             if (records.Count == 0) return "Error: no records in the ADIF data";
