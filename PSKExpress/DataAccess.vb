@@ -60,7 +60,6 @@ Public Class DataAccess
                 dt.Load(reader)
                 dt.TableName = logname
                 reader.Close()
-                cnn.Close()
             End Using
         Catch ex As Exception
             Dim msg As New ExceptionHandler
